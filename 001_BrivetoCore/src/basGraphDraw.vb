@@ -270,7 +270,7 @@ Module basGraphDraw
 					'２００７年３月２５日　追加
 					'操作条件の"比率か数字"関わります
 					If cond.SetElectricTargetValue = True Then
-						gd.GoalTotal = cond.Value(gd.TargetMonth)
+						gd.GoalTotal = cond.TargetEnergy(gd.TargetMonth)
 					Else
 						If conscost = 0 Then
 							gd.GoalTotal = 0
@@ -327,7 +327,7 @@ Module basGraphDraw
 						' 操作条件の"比率か数字"関わります
 						With cond
 							If .SetElectricTargetValue = True Then
-								gd.Items(i).GoalValue = .Value(i)
+								gd.Items(i).GoalValue = .TargetEnergy(i)
 							Else
 								' ２００７年５月１５日
 								' 独自の判断を排除する
@@ -377,7 +377,7 @@ Module basGraphDraw
 					' 月ごと（暦日表示）
 					If cond.SetElectricTargetValue = True Then
 						'金額で指定された時
-						gd.GoalTotal = conscost * cond.Value(gd.TargetMonth)
+						gd.GoalTotal = conscost * cond.TargetEnergy(gd.TargetMonth)
 					Else
 						gd.GoalTotal = cond.TargetCost(gd.TargetMonth)
 					End If
@@ -420,7 +420,7 @@ Module basGraphDraw
 
 						With cond
 							If .SetElectricTargetValue = True Then
-								gd.Items(i).GoalValue = conscost * .Value(i)
+								gd.Items(i).GoalValue = conscost * .TargetEnergy(i)
 							Else
 								gd.Items(i).GoalValue = .TargetCost(i)
 							End If
@@ -482,7 +482,7 @@ Module basGraphDraw
 						' 操作条件の"比率か数字"関わります
 						With cond
 							If .SetElectricTargetValue = True Then
-								gd.Items(i).GoalValue = .Value(i)
+								gd.Items(i).GoalValue = .TargetEnergy(i)
 							Else
 								If conscost = 0 Then
 									' ２００７年５月１５日
@@ -746,6 +746,51 @@ Module basGraphDraw
 		Return result
 	End Function
 
+
+#Region "描画パラメタの作成"
+	''' <summary>
+	''' Fills gp for the screen (600x240 axes image, bars image 40 px per item, scrolled under a
+	''' 12-item plot area) or for the printer (2100x720 image, every item left of the legend at
+	''' x = 1800). Ten grid rows of GeoScale pixels span the plot area, and ZeroY is the row of value 0
+	''' below the top line, which is labelled MaximumValue.
+	''' </summary>
+	Public Sub CreateGraphParameter( _
+		ByVal target As GraphDrawTarget, _
+		ByRef gd As GraphData, _
+		ByVal baseFont As Font, _
+		ByRef gp As GraphParameters _
+	)
+		gp = Nothing
+		If target = GraphDrawTarget.Screen Then
+			gp.GeoScale = 20
+			gp.GraphRect = New Rectangle(60, 20, 480, 10 * gp.GeoScale)
+			gp.ItemWidth = 40
+			gp.GoalLineWidth = 2
+			gp.FontSize = 9
+		Else
+			gp.GeoScale = 60
+			gp.GraphRect = New Rectangle(180, 60, 1560, 10 * gp.GeoScale)
+			gp.ItemWidth = gp.GraphRect.Width \ gd.Count
+			gp.GoalLineWidth = 4
+			gp.FontSize = 12
+		End If
+		gp.Padding = gp.ItemWidth \ 5
+		gp.ZeroY = gp.GraphRect.Top + gp.GeoScale * (gd.MaximumValue \ gd.Scale)
+
+		gp.GraphBackColor = Color.White
+		' The bars image is cleared with this colour and painted with it transparent.
+		gp.GraphKeyColor = Color.Magenta
+		gp.AxesColor = Color.Black
+		gp.UpwardPenColor = Color.DarkOrange
+		gp.UpwardBarColor = Color.Orange
+		gp.DownwardPenColor = Color.SteelBlue
+		gp.DownwardBarColor = Color.LightSkyBlue
+		gp.GoalLineColor = Color.Red
+
+		gp.FontFamilyName = baseFont.FontFamily.Name
+		gp.FontColor = Color.Black
+	End Sub
+#End Region
 
 #Region "軸項目、スケールの描画"
 	Public Function DrawAxes( _

@@ -215,4 +215,57 @@ Module basRegistry
         Return False
     End Function
 
+    ''' <summary>
+    ''' Reads back what SetGraphCondition wrote. A value that is absent or does not parse keeps the
+    ''' value condObj already holds.
+    ''' </summary>
+    Friend Function GetGraphCondition(condObj As GraphCondition) As Boolean
+        Dim regKey As RegistryKey = Nothing
+        Dim idx As Integer
+
+        Try
+            regKey = Registry.CurrentUser.OpenSubKey(SUBKEY_GRAPH)
+            If (regKey Is Nothing) Then
+                Return False
+            End If
+
+            ReadGraphValue(regKey, "KIND", condObj.Kind)
+            ReadGraphValue(regKey, "YEAR", condObj.Year)
+            ReadGraphValue(regKey, "MONTH", condObj.Month)
+            ReadGraphValue(regKey, "APPOINT_MONTH", condObj.MonthAppoint)
+            ReadGraphValue(regKey, "OPT_ELEC_VALUE", condObj.SetElectricTargetValue)
+            ReadGraphValue(regKey, "LUMP_SET", condObj.LumpSet)
+
+            For idx = 1 To 12
+                ReadGraphValue(regKey, String.Format("ELEC_VALUE_{0:00}", idx), condObj(idx))
+                ReadGraphValue(regKey, String.Format("ELEC_COST_{0:00}", idx), condObj.TargetCost(idx))
+            Next
+
+            ReadGraphValue(regKey, "GENE_COST", condObj.GenerateCost)
+            ReadGraphValue(regKey, "USE_COST", condObj.ConsumeCost)
+            ReadGraphValue(regKey, "SELL_COST", condObj.SellCost)
+            ReadGraphValue(regKey, "BUY_COST", condObj.BuyCost)
+
+            Return True
+        Catch ex As Exception
+        Finally
+            If (regKey Is Nothing) = False Then
+                regKey.Close()
+                regKey = Nothing
+            End If
+        End Try
+
+        Return False
+    End Function
+
+    Private Sub ReadGraphValue(regKey As RegistryKey, name As String, ByRef value As Integer)
+        Dim num As Integer
+        If Integer.TryParse(CStr(regKey.GetValue(name, "")), num) Then value = num
+    End Sub
+
+    Private Sub ReadGraphValue(regKey As RegistryKey, name As String, ByRef value As Boolean)
+        Dim flag As Boolean
+        If Boolean.TryParse(CStr(regKey.GetValue(name, "")), flag) Then value = flag
+    End Sub
+
 End Module

@@ -57,7 +57,7 @@ Friend Class frmGoalSetting
             Dim i As Integer
             ' Months are indexed 1 to 12, so both arrays must accept index 12.
             For i = 1 To 12
-                .month(i).Text = mGraphCondition.month(i).ToString()
+                .txtElectricValue(i).Text = mGraphCondition.TargetEnergy(i).ToString()
                 .txtElectricCost(i).Text = mGraphCondition.TargetCost(i).ToString()
             Next
 
@@ -129,6 +129,26 @@ Friend Class frmGoalSetting
         If Not (noClose) Then
             e.Cancel = True
         End If
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        With ucElectricCost
+            mGraphCondition.GenerateCost = CInt("0" & .txtGeneElectricCost.Text)
+            mGraphCondition.ConsumeCost = CInt("0" & .txtUseElectricCost.Text)
+            mGraphCondition.SellCost = CInt("0" & .txtSellElectricCost.Text)
+            mGraphCondition.BuyCost = CInt("0" & .txtBuyElectricCost.Text)
+        End With
+        With Me.ucGoalValue
+            mGraphCondition.SetElectricTargetValue = .optElectricValue.Checked
+            mGraphCondition.LumpSet = .chkLumpSet.Checked
+            For i As Integer = 1 To 12
+                mGraphCondition.TargetEnergy(i) = CInt("0" & .txtElectricValue(i).Text)
+                mGraphCondition.TargetCost(i) = CInt("0" & .txtElectricCost(i).Text)
+            Next
+        End With
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        noClose = True
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -422,6 +422,18 @@ Public Class ucElectric
     Me.pbxGraph.Invalidate()
   End Sub
 
+  ' グラフ描画: 軸の上に、スクロール位置の分だけずらした棒を描画領域の中だけに重ねる
+  Private Sub pbxGraph_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+    If imgAxes Is Nothing OrElse imgBars Is Nothing Then Return
+    e.Graphics.DrawImage(imgAxes, 0, 0)
+    Using attr As New System.Drawing.Imaging.ImageAttributes()
+      attr.SetColorKey(mKeyColor, mKeyColor)
+      Dim x As Integer = mGraphRect.Left - (Me.barHScrollGraph.Value - Me.barHScrollGraph.Minimum) * mItemWidth
+      e.Graphics.SetClip(New Rectangle(mGraphRect.Left, 0, mGraphRect.Width, imgBars.Height))
+      e.Graphics.DrawImage(imgBars, New Rectangle(x, 0, imgBars.Width, imgBars.Height), 0, 0, imgBars.Width, imgBars.Height, GraphicsUnit.Pixel, attr)
+    End Using
+  End Sub
+
   ' 設定
   Private Sub btnSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetting.Click
     Call ShowSetting()

@@ -2,7 +2,6 @@ Imports System.ComponentModel
 Imports System.Text
 Imports System.Drawing.Imaging
 
-Public Delegate Function BackgroundTaskDelegate(ByVal arguments As Object, ByVal bgw As BackgroundWorker, ByVal e As DoWorkEventArgs) As Object
 
 Public Class ucPicture
     Private mPreviewState As PreviewState = PreviewState.NoPreview

@@ -1,0 +1,3 @@
+''' <summary>概要</summary>
+Public Class ucMain
+End Class
