@@ -2,67 +2,64 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs a test body on its own STA thread, as the program's UI runs, and answers the modal
-''' dialogs the body opens in the order given, as a user would click them.
+''' windows the body opens in the order given, as a user would.
 ''' </summary>
 Module UiThread
-    Private ReadOnly mAnswers As New Queue(Of Action(Of Form))
+    Private ReadOnly mAnswers As New Queue(Of Func(Of Form, Boolean))
 
-    ''' <summary>The next modal window gets this handling: a button click, or anything else.</summary>
-    Sub Answer(ByVal handling As Action(Of Form))
+    ''' <summary>The texts of the modal windows that came up, in order, answered or not.</summary>
+    Public ReadOnly Shown As New List(Of String)
+
+    ''' <summary>The next modal window gets this handling, tried until it returns True.</summary>
+    Sub Answer(ByVal handling As Func(Of Form, Boolean))
         SyncLock mAnswers
             mAnswers.Enqueue(handling)
         End SyncLock
     End Sub
 
-    ''' <summary>Clicks the button of the next modal window whose text or result fits.</summary>
+    ''' <summary>The next modal window gets a click on the button with this text, once it can be clicked.</summary>
     Sub Answer(ByVal button As String)
-        Answer(Sub(f) ClickButton(f, button))
+        Answer(Function(f) ClickButton(f, button))
     End Sub
 
-    Sub ClickButton(ByVal f As Control, ByVal button As String)
-        For Each c As Control In f.Controls
-            If TypeOf c Is Button AndAlso (c.Text.Replace("&", "") = button OrElse CType(c, Button).DialogResult.ToString() = button) Then
+    Function ClickButton(ByVal parent As Control, ByVal button As String) As Boolean
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "").StartsWith(button) Then
+                If Not (c.Visible AndAlso c.Enabled) Then Return False
                 CType(c, Button).PerformClick()
-                Return
+                Return True
             End If
-            If c.HasChildren Then ClickButton(c, button)
+            If c.HasChildren AndAlso ClickButton(c, button) Then Return True
         Next
-    End Sub
+        Return False
+    End Function
 
-    ReadOnly Property Pending As Integer
-        Get
-            SyncLock mAnswers
-                Return mAnswers.Count
-            End SyncLock
-        End Get
-    End Property
-
-    ''' <summary>Opened modal windows that no answer was queued for, by their texts.</summary>
-    Public Unanswered As New List(Of String)
+    Private Function Describe(ByVal c As Control) As String
+        Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control)().Select(Function(x) Describe(x)))
+    End Function
 
     Sub Run(ByVal body As Action)
         Dim failure As Exception = Nothing
-        Unanswered.Clear()
+        Shown.Clear()
         Dim t As New Thread(
             Sub()
-                Dim seen As New HashSet(Of Form)
-                Dim timer As New Windows.Forms.Timer With {.Interval = 200}
+                Dim handled As New Dictionary(Of Form, Func(Of Form, Boolean))
+                Dim timer As New Windows.Forms.Timer With {.Interval = 100}
                 AddHandler timer.Tick,
                     Sub()
                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                            If f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f) Then
-                                seen.Add(f)
-                                Dim handling As Action(Of Form) = Nothing
+                            If Not (f.Modal AndAlso f.Visible) Then Continue For
+                            If Not handled.ContainsKey(f) Then
+                                Shown.Add(Describe(f))
+                                Dim handling As Func(Of Form, Boolean) = Nothing
                                 SyncLock mAnswers
                                     If mAnswers.Count > 0 Then handling = mAnswers.Dequeue()
                                 End SyncLock
-                                If handling Is Nothing Then
-                                    Unanswered.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                    f.Close()
-                                Else
-                                    handling(f)
-                                End If
+                                ' A window nobody expected is closed, and the test sees it in Shown.
+                                If handling Is Nothing Then handling = Function(x) ClickButton(x, "OK") OrElse ClickButton(x, "No") OrElse ClickButton(x, "いいえ")
+                                handled(f) = handling
                             End If
+                            If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
                         Next
                     End Sub
                 timer.Start()
@@ -80,6 +77,15 @@ Module UiThread
         SyncLock mAnswers
             mAnswers.Clear()
         End SyncLock
-        If failure IsNot Nothing Then Throw New Exception("UI thread: " & failure.Message, failure)
+        If failure IsNot Nothing Then Throw New Exception("UI thread: " & failure.ToString(), failure)
+    End Sub
+
+    ''' <summary>Lets the form handle its messages for a while, as it would between clicks.</summary>
+    Sub Pump(Optional ByVal milliseconds As Integer = 300)
+        Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Date.Now < until
     End Sub
 End Module

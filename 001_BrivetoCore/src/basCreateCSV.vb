@@ -720,9 +720,9 @@ Public Module basCreateCSV
                             For indexWork = shiftStartIndex To shiftEndIndex Step -1
                                 object_CSV.WriteComma()
                                 Dim index As Integer = indexWork
-                                ' A count of -1 is written as 0. The replacement is also stored
-                                ' back into mf1.DayData_35Day, so the caller sees the change.
-                                If mf1.DayData_35Day(index).ReceiveCount = -1 Then mf1.DayData_35Day(index).ReceiveCount = 0
+                                ' An erased count (&HFF) is written as 0. The replacement is also
+                                ' stored back into mf1.DayData_35Day, so the caller sees the change.
+                                If mf1.DayData_35Day(index).ReceiveCount = &HFF Then mf1.DayData_35Day(index).ReceiveCount = 0
                                 object_CSV.Write(mf1.DayData_35Day(index).ReceiveCount)
                             Next
                             If addDay.Date = lastDate.Date Then

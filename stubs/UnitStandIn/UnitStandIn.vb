@@ -53,10 +53,12 @@ Module UnitStandIn
         If port IsNot Nothing Then
             Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(SERIALCOMM)
                 key.SetValue(PORT_VALUE, port)
+                key.Flush()
             End Using
         End If
         mInput = Console.OpenStandardInput()
         mOutput = Console.OpenStandardOutput()
+        Log("ready")
         Try
             Do
                 Dim first As Integer = ReadByte()

@@ -1,0 +1,100 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' A unit's history to test with, and the unit's stand-in (stubs/UnitStandIn) serving it on a
+''' pseudo-terminal linked as COM3 in the test's folder, the port registered as the unit's driver
+''' would.
+''' </summary>
+Module Sample
+    ''' <summary>
+    ''' Started 2024-01-10, last half hour 2024-10-15 13:30. Day records for 2024-10-01..10 in
+    ''' reverse physical order, generation 100 + day; month records for 2024-01..09, generation
+    ''' 1000 · month; half-hour k (k minutes·30 before the last) generates k Mod 500.
+    ''' </summary>
+    Function Table() As basMainTable.NewMiddleFile1_tbl
+        Dim t As New basMainTable.NewMiddleFile1_tbl
+        t.Initialize()
+        t.LatestSetting.ManagementData.EEPROMVersion(0) = 3
+        With t.LatestSetting.OperateState
+            .OparateStartDate.Year = 2024 - 1995 : .OparateStartDate.Month = 1 : .OparateStartDate.Day = 10
+            .LastOperateDate.Year = 2024 - 1995 : .LastOperateDate.Month = 10 : .LastOperateDate.Day = 15
+        End With
+        t.EEPROMAddress = 5
+        With t.Latest30minDate
+            .Year = 2024 - 1995 : .Month = 10 : .Day = 15 : .Hour = 13 : .Minutes = 30
+        End With
+        For k As Integer = 0 To 1679
+            t.DayData_35Day(k).GenerateEle_HalfHour = CShort(k Mod 500)
+            t.DayData_35Day(k).BuyEle_HalfHour = 7
+            t.DayData_35Day(k).ReceiveCount = 1
+        Next
+        For d As Integer = 1 To 10
+            SetDay(t.AddtionAmount_13Mon(10 - d), 2024, 10, d, 100 + d, 20 + d, 300 + d)
+        Next
+        For m As Integer = 1 To 9
+            With t.AddtionAmount_5Year(m - 1)
+                .Year = 2024 - 1995 : .Month = CByte(m) : .Day = 1
+                .AddtionGenerate = CShort(1000 * m) : .AddtionSellEle = CShort(100 * m) : .AddtionBuyEle = CShort(500 * m)
+            End With
+        Next
+        Return t
+    End Function
+
+    Sub SetDay(ByRef rec As basMainTable.AddtionAmountDay_tbl, ByVal y As Integer, ByVal m As Integer, ByVal d As Integer, ByVal generate As Integer, ByVal sell As Integer, ByVal buy As Integer)
+        rec.Year = CByte(y - 1995) : rec.Month = CByte(m) : rec.Day = CByte(d)
+        rec.AdditionGenerate = CShort(generate) : rec.AdditionSellEle = CShort(sell) : rec.AdditionBuyEle = CShort(buy)
+    End Sub
+
+    Function Image(ByVal t As basMainTable.NewMiddleFile1_tbl) As Byte()
+        Using ms As New MemoryStream(), w As New VeltalorBinaryWriter(ms)
+            w.WriteEEPROM(t)
+            w.Flush()
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    ReadOnly Property Stubs As String
+        Get
+            Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs"))
+        End Get
+    End Property
+
+    ''' <summary>The unit's stand-in, serving an image; its files and log are in Folder.</summary>
+    Class Unit
+        Implements IDisposable
+        Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "unit-" & Guid.NewGuid().ToString("N"))
+        Public ReadOnly ImagePath As String = Path.Combine(Folder, "eeprom.bin")
+        Private ReadOnly mSocat As Process
+
+        Sub New(ByVal image As Byte(), Optional ByVal options As String = "")
+            Directory.CreateDirectory(Folder)
+            File.WriteAllBytes(ImagePath, image)
+            Dim link As String = Path.Combine(Environment.CurrentDirectory, "COM3")
+            File.Delete(link)
+            Dim exe As String = Path.Combine(Stubs, "UnitStandIn", "bin", "Debug", "net48", "UnitStandIn.exe")
+            mSocat = Process.Start(New ProcessStartInfo("socat",
+                String.Format("PTY,link={0},raw,echo=0 ""EXEC:mono {1} --image {2} --out {3} --hold {0} {4}""", link, exe, ImagePath, Folder, options)) With {.UseShellExecute = False})
+            For i As Integer = 1 To 100
+                If File.Exists(Path.Combine(Folder, "unit.log")) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("HARDWARE\DEVICEMAP\SERIALCOMM")
+                key.SetValue("\Device\PMD47CVRCOM0", "COM3")
+            End Using
+        End Sub
+
+        ''' <summary>The requests the unit saw, a line each.</summary>
+        Function Log() As String()
+            Dim p As String = Path.Combine(Folder, "unit.log")
+            Return If(File.Exists(p), File.ReadAllLines(p), New String() {})
+        End Function
+
+        Sub Dispose() Implements IDisposable.Dispose
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("HARDWARE\DEVICEMAP\SERIALCOMM")
+                key.DeleteValue("\Device\PMD47CVRCOM0", False)
+            End Using
+            If Not mSocat.HasExited Then mSocat.Kill()
+            mSocat.WaitForExit()
+        End Sub
+    End Class
+End Module
