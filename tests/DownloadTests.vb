@@ -9,6 +9,8 @@ Public Class DownloadTests
         For Each f As String In {"briveto_data1.bin", "briveto_data2.bin"}
             If File.Exists(WorkFile(f)) Then File.SetAttributes(WorkFile(f), FileAttributes.Normal) : File.Delete(WorkFile(f))
         Next
+        ' No download yet today, so the power tab offers one.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\BRIVETO\LASTDOWNLOAD", False)
         Using unit As New Sample.Unit(image)
             UiThread.Run(
                 Sub()

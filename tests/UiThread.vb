@@ -1,11 +1,16 @@
 Imports System.Threading
 
+' The tests share one display, one COM3 and the program's files, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
-''' Runs a test body on its own STA thread, as the program's UI runs, and answers the modal
-''' windows the body opens in the order given, as a user would.
+''' Runs every test body on one UI thread, one after another, as the program has one UI thread,
+''' and answers the modal windows the body opens in the order given, as a user would.
 ''' </summary>
 Module UiThread
     Private ReadOnly mAnswers As New Queue(Of Func(Of Form, Boolean))
+    Private ReadOnly mWork As New Concurrent.BlockingCollection(Of Action)
+    Private mThread As Thread
 
     ''' <summary>The texts of the modal windows that came up, in order, answered or not.</summary>
     Public ReadOnly Shown As New List(Of String)
@@ -39,45 +44,59 @@ Module UiThread
     End Function
 
     Sub Run(ByVal body As Action)
+        SyncLock mWork
+            If mThread Is Nothing Then
+                mThread = New Thread(AddressOf RunLoop) With {.IsBackground = True}
+                mThread.SetApartmentState(ApartmentState.STA)
+                mThread.Start()
+            End If
+        End SyncLock
         Dim failure As Exception = Nothing
         Shown.Clear()
-        Dim t As New Thread(
-            Sub()
-                Dim handled As New Dictionary(Of Form, Func(Of Form, Boolean))
-                Dim timer As New Windows.Forms.Timer With {.Interval = 100}
-                AddHandler timer.Tick,
-                    Sub()
-                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                            If Not (f.Modal AndAlso f.Visible) Then Continue For
-                            If Not handled.ContainsKey(f) Then
-                                Shown.Add(Describe(f))
-                                Dim handling As Func(Of Form, Boolean) = Nothing
-                                SyncLock mAnswers
-                                    If mAnswers.Count > 0 Then handling = mAnswers.Dequeue()
-                                End SyncLock
-                                ' A window nobody expected is closed, and the test sees it in Shown.
-                                If handling Is Nothing Then handling = Function(x) ClickButton(x, "OK") OrElse ClickButton(x, "No") OrElse ClickButton(x, "いいえ")
-                                handled(f) = handling
-                            End If
-                            If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
-                        Next
-                    End Sub
-                timer.Start()
-                Try
-                    body()
-                Catch ex As Exception
-                    failure = ex
-                Finally
-                    timer.Dispose()
-                End Try
-            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
+        Using done As New ManualResetEventSlim()
+            mWork.Add(
+                Sub()
+                    Try
+                        body()
+                    Catch ex As Exception
+                        failure = ex
+                    Finally
+                        done.Set()
+                    End Try
+                End Sub)
+            done.Wait()
+        End Using
         SyncLock mAnswers
             mAnswers.Clear()
         End SyncLock
         If failure IsNot Nothing Then Throw New Exception("UI thread: " & failure.ToString(), failure)
+    End Sub
+
+    Private Sub RunLoop()
+        Dim handled As New Dictionary(Of Form, Func(Of Form, Boolean))
+        Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not (f.Modal AndAlso f.Visible) Then Continue For
+                    If Not handled.ContainsKey(f) Then
+                        Shown.Add(Describe(f))
+                        Dim handling As Func(Of Form, Boolean) = Nothing
+                        SyncLock mAnswers
+                            If mAnswers.Count > 0 Then handling = mAnswers.Dequeue()
+                        End SyncLock
+                        ' A window nobody expected is closed, and the test sees it in Shown.
+                        If handling Is Nothing Then handling = Function(x) ClickButton(x, "OK") OrElse ClickButton(x, "No")
+                        handled(f) = handling
+                    End If
+                    If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
+                Next
+            End Sub
+        timer.Start()
+        For Each work As Action In mWork.GetConsumingEnumerable()
+            handled.Clear()
+            work()
+        Next
     End Sub
 
     ''' <summary>Lets the form handle its messages for a while, as it would between clicks.</summary>

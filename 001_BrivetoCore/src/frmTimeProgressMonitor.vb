@@ -381,6 +381,23 @@ Friend Class frmTimeProgressMonitor
     Private Sub frmProgressMonitor_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
 
+        '所要時間の1%間隔でTimerイベント発生
+        'Timer開始とStopWatch開始はほぼ同時
+        '所要時間の1/100が100未満なら100(0.1秒間隔)とする
+        Dim iInterval As Integer = System.Math.Max(CInt(mRequiredTime / 100), 100)
+        ' There is one tick per 1% of RequiredTime, never less than 100 ms. For example, 30000 ms
+        ' gives 300 ms ticks, and 5000 ms gives 50, which is raised to 100. No messages are pumped
+        ' between starting the timer and starting the stopwatch, so the first Tick always finds
+        ' mStopWatch set. Both run before the worker starts: a short task can complete during the
+        ' DoEvents below, and its RunWorkerCompleted stops them.
+        bgTimer.Interval = iInterval
+
+        'Timer開始
+        bgTimer.Start()
+
+        '時間計測ON
+        mStopWatch = System.Diagnostics.Stopwatch.StartNew()
+
         '別スレッドとして起動する
         bgWorker.RunWorkerAsync(mArgument)
 
@@ -400,22 +417,6 @@ Friend Class frmTimeProgressMonitor
 
         '再描画
         Application.DoEvents()
-
-        '所要時間の1%間隔でTimerイベント発生
-        'Timer開始とStopWatch開始はほぼ同時
-        '所要時間の1/100が100未満なら100(0.1秒間隔)とする
-        Dim iInterval As Integer = System.Math.Max(CInt(mRequiredTime / 100), 100)
-        ' There is one tick per 1% of RequiredTime, never less than 100 ms. For example, 30000 ms
-        ' gives 300 ms ticks, and 5000 ms gives 50, which is raised to 100. No messages are pumped
-        ' between starting the timer and starting the stopwatch, so the first Tick always finds
-        ' mStopWatch set.
-        bgTimer.Interval = iInterval
-
-        'Timer開始
-        bgTimer.Start()
-
-        '時間計測ON
-        mStopWatch = System.Diagnostics.Stopwatch.StartNew()
 
     End Sub
 #End Region

@@ -1,0 +1,89 @@
+Public Class MaintenanceTests
+    ''' <summary>Chooses connect point and work in the maintenance tab, as the user does, and runs it.</summary>
+    Private Shared Sub Execute(ByVal frm As VeltalorMainForm, ByVal connectPoint As String, ByVal work As String, Optional ByVal file As String = "")
+        With frm.MaintenacePanel
+            .cboConnectPoint.SelectedItem = connectPoint
+            .cboWork.SelectedItem = work
+            .txtReferenceWork.Text = file
+            .btnExecute.PerformClick()
+        End With
+        UiThread.Pump()
+    End Sub
+
+    Private Shared Function Newest(ByVal pattern As String) As String
+        Return Directory.GetFiles(basUtil.WorkingDirectory, pattern).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
+    End Function
+
+    <Fact>
+    Sub MaintenanceToolStartsOnItsTabWithItsColours()
+        UiThread.Run(
+            Sub()
+                Using frm As New VeltalorMainForm(True)
+                    frm.Show()
+                    UiThread.Pump()
+                    Assert.Null(frm.MainButton)
+                    Assert.Null(frm.MainPanel)
+                    Assert.True(frm.MaintenacePanel.Visible)
+                    Assert.Equal(Color.FromArgb(51, 51, 51), frm.MaintenacePanel.BackColor)
+                    Assert.Equal(4, frm.MaintenacePanel.cboConnectPoint.Items.Count)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub ReadWriteBackAndReadAgainAPMD47C()
+        Dim image As Byte() = Sample.Image(Sample.Table())
+        Using unit As New Sample.Unit(image)
+            UiThread.Run(
+                Sub()
+                    Using frm As New VeltalorMainForm(True)
+                        frm.Show()
+                        UiThread.Pump()
+                        UiThread.Answer("OK")
+                        UiThread.Answer("OK")
+                        Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_DATA_GET_PMD47C)
+                        Assert.Equal(image, File.ReadAllBytes(Newest("pmd47c_r*.bin")))
+                        Assert.Contains("2024/10/03,103,23,303", File.ReadAllText(Newest(Date.Today.ToString("yyyy-MM-dd") & "_history*.csv"), Text.Encoding.GetEncoding(932)))
+
+                        ' An image whose path names PMD47C goes to the unit as it is.
+                        Dim changed As Byte() = CType(image.Clone(), Byte())
+                        changed(700) = 42
+                        Dim upload As String = Path.Combine(unit.Folder, "PMD47C_new.bin")
+                        IO.File.WriteAllBytes(upload, changed)
+                        UiThread.Answer("OK")
+                        Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_DATA_UPLOAD, upload)
+                        Assert.Equal(changed, IO.File.ReadAllBytes(unit.ImagePath))
+
+                        UiThread.Answer("OK")
+                        UiThread.Answer("OK")
+                        Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_DATA_GET_PMD47C)
+                        Assert.Equal(changed, IO.File.ReadAllBytes(Newest("pmd47c_r*.bin")))
+                    End Using
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub FirmwareUpdateReachesTheUnitAndTheEndButtonCloses()
+        Using unit As New Sample.Unit(Sample.Image(Sample.Table()))
+            UiThread.Run(
+                Sub()
+                    Dim frm As New VeltalorMainForm(True)
+                    frm.Show()
+                    UiThread.Pump()
+                    Dim firmware As Byte() = New Byte() {6, &HA0, 9, 0}.Concat(Enumerable.Range(0, 300).Select(Function(i) CByte(i Mod 251))).ToArray()
+                    Dim upload As String = Path.Combine(unit.Folder, "PMD47C_fw.bin")
+                    IO.File.WriteAllBytes(upload, firmware)
+                    UiThread.Answer("OK")
+                    Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_FIRMWARE_UPLOAD, upload)
+                    Assert.Equal(firmware, IO.File.ReadAllBytes(Path.Combine(unit.Folder, "firmware.bin")))
+                    Assert.False(frm.ComPort.IsOpen)
+
+                    UiThread.Answer("Yes")
+                    frm.MaintenacePanel.btnEnd.PerformClick()
+                    UiThread.Pump()
+                    Assert.True(frm.IsDisposed OrElse Not frm.Visible)
+                End Sub)
+        End Using
+    End Sub
+End Class
