@@ -27,6 +27,15 @@ Module UiThread
         Answer(Function(f) ClickButton(f, button))
     End Sub
 
+    ''' <summary>Answers given that no window has taken yet.</summary>
+    ReadOnly Property Pending As Integer
+        Get
+            SyncLock mAnswers
+                Return mAnswers.Count
+            End SyncLock
+        End Get
+    End Property
+
     Function ClickButton(ByVal parent As Control, ByVal button As String) As Boolean
         For Each c As Control In parent.Controls
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "").StartsWith(button) Then
