@@ -73,7 +73,9 @@ Module UiThread
                         done.Set()
                     End Try
                 End Sub)
-            done.Wait()
+            If Not done.Wait(TimeSpan.FromSeconds(90)) Then
+                Throw New TimeoutException("UI thread still busy; windows shown: " & String.Join(" / ", Shown))
+            End If
         End Using
         SyncLock mAnswers
             mAnswers.Clear()
@@ -98,7 +100,12 @@ Module UiThread
                         If handling Is Nothing Then handling = Function(x) ClickButton(x, "OK") OrElse ClickButton(x, "No")
                         handled(f) = handling
                     End If
-                    If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
+                    Try
+                        If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
+                    Catch ex As Exception
+                        Shown.Add("answer failed: " & ex.ToString())
+                        handled(f) = Nothing
+                    End Try
                 Next
             End Sub
         timer.Start()

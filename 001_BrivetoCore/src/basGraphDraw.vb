@@ -778,8 +778,9 @@ Module basGraphDraw
 		gp.ZeroY = gp.GraphRect.Top + gp.GeoScale * (gd.MaximumValue \ gd.Scale)
 
 		gp.GraphBackColor = Color.White
-		' The bars image is cleared with this colour and painted with it transparent.
-		gp.GraphKeyColor = Color.Magenta
+		' The bars image is cleared with this near-white colour, which no pen uses, and painted with
+		' it transparent, so text edges blend as on the white background.
+		gp.GraphKeyColor = Color.FromArgb(254, 254, 254)
 		gp.AxesColor = Color.Black
 		gp.UpwardPenColor = Color.DarkOrange
 		gp.UpwardBarColor = Color.Orange

@@ -50,9 +50,9 @@ Public Class ucElectric
     Dim tmon As Integer
     ' メイングラフを描画できるかチェック
     Dim tyi As Integer
-    ' The year index is offset by 10 to index the MF2 year tables; for 2005 (index 1) this gives
-    ' 11.
-    tyi = Me.cmbGraphYear.SelectedIndex + 10
+    ' The year index is offset by 4 to index the MF2 year tables (year - 2000); for 2005 (index 1)
+    ' this gives 5.
+    tyi = Me.cmbGraphYear.SelectedIndex + 4
     ' Month "指定なし" at index 0 becomes -1, and January becomes 0.
     tmon = Me.cmbGraphMonth.SelectedIndex - 1
 
@@ -460,10 +460,12 @@ Public Class ucElectric
 
       ' 用紙のサイズにイメージを拡大する場合
       ' drawImageの引数に用紙の幅、高さを追加する
-      Dim ps As RectangleF = e.Graphics.VisibleClipBounds
+      ' The page's bounds, in the printer graphics' units: a printer graphics may report empty
+      ' VisibleClipBounds (as under Mono), which would draw the graph at size 0.
+      Dim ps As RectangleF = e.PageBounds
       ' Using the smaller ratio keeps the aspect ratio. On a 1000x700 area, min(0.476, 0.972)
       ' draws the image 1000x343.
-      Dim c As Double = Math.Min(ps.Width / imgPrint.Width, e.Graphics.VisibleClipBounds.Height / imgPrint.Height)
+      Dim c As Double = Math.Min(ps.Width / imgPrint.Width, ps.Height / imgPrint.Height)
       .DrawImage(imgPrint, 0, 0, CInt(imgPrint.Width * c), CInt(imgPrint.Height * c))
 
       ' ヘッダ(タイトルの出力)

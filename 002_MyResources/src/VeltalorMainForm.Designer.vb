@@ -186,6 +186,7 @@ Partial Class VeltalorMainForm
         '
         'VeltalorMainForm
         '
+        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(736, 560)
         Me.Controls.Add(Me.ucMain)
         Me.Controls.Add(Me.ucElectric)
