@@ -4,8 +4,9 @@
  *                        -1 when it can't be read; ucPicture hands this on as the mode.
  *   rdcReduceColorBmp(src, dstOS2, dstWin, colours, mode)
  *                        reads the 24- or 32-bit bitmap src, reduces it by median cut to at most
- *                        `colours` colours (2..256), and writes it as an 8-bit OS/2 bitmap (the
- *                        file sent to the unit) and as an 8-bit Windows bitmap (the preview).
+ *                        `colours` colours (2..256), each the mean of the pixels it stands for,
+ *                        and writes it as an 8-bit OS/2 bitmap (the file sent to the unit) and as
+ *                        an 8-bit Windows bitmap (the preview), each with a full 256-entry palette.
  *                        0 on success, -1 when src can't be read, -2 when a file can't be written.
  * Built as libEnReduceColor.so, which Mono finds for "EnReduceColor.dll". */
 #include <stdio.h>
@@ -77,7 +78,7 @@ static void box_fit(const long *hist, box_t *b)
 static int write_bmp(const char *name, int os2, int w, int h, const unsigned char pal[][3], int ncol, const unsigned char *idx)
 {
     int hdr = os2 ? 12 : 40, entry = os2 ? 3 : 4, stride = (w + 3) & ~3;
-    long palsize = (long)entry * (os2 ? 256 : ncol), bits = 14 + hdr + palsize, total = bits + (long)stride * h;
+    long palsize = (long)entry * 256, bits = 14 + hdr + palsize, total = bits + (long)stride * h;
     unsigned char *out = calloc(total, 1);
     FILE *f;
     out[0] = 'B'; out[1] = 'M';
@@ -89,7 +90,7 @@ static int write_bmp(const char *name, int os2, int w, int h, const unsigned cha
     } else {
         wr32(out + 18, w); wr32(out + 22, h); wr16(out + 26, 1); wr16(out + 28, 8);
         wr32(out + 34, (unsigned)stride * h); wr32(out + 38, 2835); wr32(out + 42, 2835);
-        wr32(out + 46, ncol); wr32(out + 50, ncol);
+        wr32(out + 46, 256); wr32(out + 50, ncol);
     }
     for (int i = 0; i < ncol; i++) {
         unsigned char *p = out + 14 + hdr + i * entry;
@@ -111,6 +112,7 @@ short rdcReduceColorBmp(const char *src, const char *dstOS2, const char *dstWin,
     unsigned char *data = load(src, &size);
     int w, h, bpp, topdown = 0, stride;
     long off, *hist;
+    double (*sums)[3];
     unsigned char (*pal)[3], *idx, *rgb;
     unsigned short *map;
     box_t boxes[256];
@@ -134,13 +136,16 @@ short rdcReduceColorBmp(const char *src, const char *dstOS2, const char *dstWin,
 
     rgb = malloc((size_t)w * h * 3);
     hist = calloc(32768, sizeof *hist);
+    sums = calloc(32768, sizeof *sums);
     for (int y = 0; y < h; y++) {
         const unsigned char *row = data + off + (long)(topdown ? y : h - 1 - y) * stride;
         for (int x = 0; x < w; x++) {
             unsigned char *p = rgb + ((long)y * w + x) * 3;
             const unsigned char *s = row + x * (bpp / 8);
             p[0] = s[2]; p[1] = s[1]; p[2] = s[0];
-            hist[(p[0] >> 3) << 10 | (p[1] >> 3) << 5 | p[2] >> 3]++;
+            int bin = (p[0] >> 3) << 10 | (p[1] >> 3) << 5 | p[2] >> 3;
+            hist[bin]++;
+            for (int k = 0; k < 3; k++) sums[bin][k] += p[k];
         }
     }
     free(data);
@@ -185,10 +190,10 @@ short rdcReduceColorBmp(const char *src, const char *dstOS2, const char *dstWin,
                 for (int bl = boxes[i].lo[2]; bl <= boxes[i].hi[2]; bl++) {
                     int c = r << 10 | g << 5 | bl;
                     map[c] = i;
-                    sum[0] += hist[c] * (r * 8 + 4.0); sum[1] += hist[c] * (g * 8 + 4.0); sum[2] += hist[c] * (bl * 8 + 4.0);
+                    for (int k = 0; k < 3; k++) sum[k] += sums[c][k];
                     n += hist[c];
                 }
-        for (int k = 0; k < 3; k++) pal[i][k] = n ? (unsigned char)(sum[k] / n) : 0;
+        for (int k = 0; k < 3; k++) pal[i][k] = n ? (unsigned char)(sum[k] / n + 0.5) : 0;
     }
     idx = malloc((size_t)w * h);
     for (long i = 0; i < (long)w * h; i++) {
@@ -197,6 +202,6 @@ short rdcReduceColorBmp(const char *src, const char *dstOS2, const char *dstWin,
     }
     ret = write_bmp(dstOS2, 1, w, h, (const unsigned char (*)[3])pal, nbox, idx);
     if (ret == 0) ret = write_bmp(dstWin, 0, w, h, (const unsigned char (*)[3])pal, nbox, idx);
-    free(rgb); free(hist); free(pal); free(map); free(idx);
+    free(rgb); free(hist); free(sums); free(pal); free(map); free(idx);
     return ret;
 }

@@ -40,7 +40,8 @@ Module UiThread
         For Each c As Control In parent.Controls
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "").StartsWith(button) Then
                 If Not (c.Visible AndAlso c.Enabled) Then Return False
-                CType(c, Button).PerformClick()
+                ' The click runs after this tick, so a window it opens is answered too.
+                c.BeginInvoke(New Action(AddressOf CType(c, Button).PerformClick))
                 Return True
             End If
             If c.HasChildren AndAlso ClickButton(c, button) Then Return True
@@ -99,6 +100,8 @@ Module UiThread
                         ' A window nobody expected is closed, and the test sees it in Shown.
                         If handling Is Nothing Then handling = Function(x) ClickButton(x, "OK") OrElse ClickButton(x, "No")
                         handled(f) = handling
+                        ' A window that closes may come back as the same form (a file dialog does).
+                        AddHandler f.VisibleChanged, Sub(sender, e) If Not CType(sender, Form).Visible Then handled.Remove(CType(sender, Form))
                     End If
                     Try
                         If handled(f) IsNot Nothing AndAlso handled(f)(f) Then handled(f) = Nothing
