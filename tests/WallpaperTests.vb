@@ -1,13 +1,20 @@
 Imports System.Drawing.Imaging
 
 Public Class WallpaperTests
-    ''' <summary>Answers a file dialog as a user would: types the name and presses its button.</summary>
+    ''' <summary>
+    ''' Answers a file dialog as a user would: types the name and presses its button, again every
+    ''' second while the dialog stays up (a click before it is ready is lost).
+    ''' </summary>
     Private Shared Function Choose(ByVal path As String) As Func(Of Form, Boolean)
+        Dim ticks As Integer = 0
         Return Function(f)
+                   ticks += 1
+                   If ticks Mod 10 <> 2 Then Return False
                    Dim box As ComboBox = Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                    If box Is Nothing Then Return False
                    box.Text = path
-                   Return UiThread.ClickButton(f, "Open") OrElse UiThread.ClickButton(f, "Save")
+                   If Not UiThread.ClickButton(f, "Open") Then UiThread.ClickButton(f, "Save")
+                   Return False
                End Function
     End Function
 

@@ -193,7 +193,8 @@ Public Class SerialCommLogic
                         ' acknowledgement.
                         mPort.ReadTimeout = 500
 
-                        command = Receive(1, 0)
+                        ' [L][L data bytes][checksum]
+                        command = Receive(2, 0)
                         '' 末尾のチェックサムだけ分けて確認
                         If CalcChecksum(command, 0, command.Length - 2) <> command(command.Length - 1) Then
                             Throw New ChecksumErrorException("チェックサム異常(ブロックデータ)")
@@ -234,7 +235,7 @@ Public Class SerialCommLogic
 
                             If bgWorker IsNot Nothing Then
                                 '' 最大でも100%
-                                Dim progress = CInt(((128 * 100) * earea.Length) \ expected)
+                                Dim progress = CInt((100 * earea.Length) \ expected)
                                 bgWorker.ReportProgress(progress)
                             End If
                         End If

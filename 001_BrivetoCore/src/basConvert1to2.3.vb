@@ -41,6 +41,7 @@ Partial Module basConvert1to2
         ' come back as the new record's initial values, not as old ones. Because this happens
         ' first, the caller's variable already refers to the new record if a later step fails.
         bfMiddleFile1 = New basMainTable.Veltalor2_NewMiddleFile1_tbl
+        bfMiddleFile1.Initialize()
         '管理情報
         '１	管理情報	A-1	EEPROMバージョン	10	2	0000h	0100h
         bfMiddleFile1.LatestSetting.ManagementData.EEPROMVersion(0) = CByte("&H" & Hex(bytInput(0)))

@@ -2143,8 +2143,8 @@ Public Module basMainTable
             Dim ret As New AddtionAmountMonth_tbl
             Call ret.Initialize()
             With ret
-                .Years(0) = Years.Year
-                .Years(1) = Years.Month
+                .Year = Years.Year
+                .Month = Years.Month
                 .AddtionGenerate = AddtionGenerate
                 .AddtionSellEle = AddtionSellEle
                 .AddtionBuyEle = AddtionBuyEle

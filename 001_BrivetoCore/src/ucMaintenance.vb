@@ -113,7 +113,8 @@ Public Class ucMaintenance
         ' 履歴情報（csvファイル）ログデータのファイル名を生成
         Select Case GetSelectedText(cboConnectPoint)
             Case My.Resources.ID_COMBO_CP_PMD47A
-                Dim eco2_data As Byte() = Nothing
+                ' EcoDataConvert1to2 fills this from index 0; RecvDataMove reads 32192 bytes of it.
+                Dim eco2_data(32191) As Byte
                 Dim convert_work As basMainTable.Veltalor2_NewMiddleFile1_tbl = New basMainTable.Veltalor2_NewMiddleFile1_tbl
                 basConvert1to2.EcoDataConvert1to2(eepData, eco2_data)
                 basConvert1to2.RecvDataMove(eco2_data, convert_work)
