@@ -144,6 +144,9 @@ Public Class GraphTests
                     ' the goal line and the yen follow at the next update
                     Draw(frm.PowerManagementPanel, 0, "2024年", 10)
                     Assert.Equal("消費／目標　3,855kWh／93kWh", frm.PowerManagementPanel.lblTassei.Text)
+                    UiThread.Answer("OK")
+                    Draw(frm.PowerManagementPanel, 1, "2024年", 10)
+                    Assert.Equal("消費／目標　115,650円／2,976円", frm.PowerManagementPanel.lblTassei.Text)
                 End Using
             End Sub)
     End Sub
