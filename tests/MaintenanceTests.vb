@@ -10,10 +10,6 @@ Public Class MaintenanceTests
         UiThread.Pump()
     End Sub
 
-    Private Shared Function Newest(ByVal pattern As String) As String
-        Return Directory.GetFiles(basUtil.WorkingDirectory, pattern).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
-    End Function
-
     <Fact>
     Sub MaintenanceToolStartsOnItsTabWithItsColours()
         UiThread.Run(

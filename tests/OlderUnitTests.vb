@@ -1,8 +1,4 @@
 Public Class OlderUnitTests
-    Private Shared Function Newest(ByVal pattern As String) As String
-        Return Directory.GetFiles(basUtil.WorkingDirectory, pattern).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
-    End Function
-
     ''' <summary>A PMD47B's dump has the same layout as the sample image, with byte 0 = 2.</summary>
     <Fact>
     Sub ReadAPMD47B()

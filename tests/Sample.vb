@@ -53,6 +53,11 @@ Module Sample
         End Using
     End Function
 
+    ''' <summary>The newest file in the working folder that fits the pattern.</summary>
+    Function Newest(ByVal pattern As String) As String
+        Return Directory.GetFiles(basUtil.WorkingDirectory, pattern).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
+    End Function
+
     ReadOnly Property Stubs As String
         Get
             Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs"))
