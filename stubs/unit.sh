@@ -4,7 +4,8 @@
 # folder, registers that port as the unit's driver would, and runs the program until it closes.
 # Usage: stubs/unit.sh [--maintenance] [--image EEPROM.bin] [--version TEXT] [--out DIR]
 #   --image    the 32768-byte EEPROM image the unit serves and stores writes into
-#              (default DIR/eeprom.bin; without one the unit can't be read)
+#              (default DIR/eeprom.bin; without one the unit can't be read), or an older
+#              unit's (PMD47A) dump, which the text-framed read serves as it is
 #   --out      where the unit keeps what it receives: firmware.bin, picture<slot>.bmp, unit.log
 #              (default ~/unit-out)
 set -euo pipefail
@@ -25,6 +26,8 @@ make -s -C "$here"
 dotnet build "$top/002_MyResources/src/App.vbproj" -nologo -v q
 app="$top/002_MyResources/src/bin/Debug/net48"
 export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$HOME/.mono/machine-registry}" MONO_IOMAP=all
+# the program is made for Japanese systems: the PMD47A conversion reads dates as yy/M/d
+export LANG=ja_JP.UTF-8
 rm -f "$app/COM3"
 socat PTY,link="$app/COM3",raw,echo=0 \
   EXEC:"mono $here/UnitStandIn/bin/Debug/net48/UnitStandIn.exe --image $image --out $out --hold $app/COM3 --register COM3 ${unit_args[*]:-}" &

@@ -53,6 +53,44 @@ Module Sample
         End Using
     End Function
 
+    ''' <summary>
+    ''' An older unit's (PMD47A) dump in the layout basConvert1to2.EcoDataConvert1to2 reads: a
+    ''' header whose words at 14, 20, 26 … 68 (high byte first) give each table's start and, four
+    ''' bytes on, its length; dates as BCD bytes YY MM DD; values as 16-bit words, high byte
+    ''' first, signed where a day's net flow is bought (+) or sold (−); every table newest first.
+    ''' The last day is 2024-10-10. Half hour s of the day k days back generates 64·k + s and nets
+    ''' +10 + k (even s) or −(20 + k) (odd s). Days 2024-10-01..10 generate 100 + day and net
+    ''' +200 + day (even days) or −(20 + day); months 2024-01..10 generate 1000 · month and net
+    ''' +500 · month (even) or −100 · month.
+    ''' </summary>
+    Function Pmd47aDump() As Byte()
+        Dim dump As New List(Of Byte)(New Byte(123) {})
+        Dim lastDay As New Date(2024, 10, 10)
+        Dim bcd = Function(n As Integer) CByte(Convert.ToInt32(n.ToString(), 16))
+        Dim word = Sub(at As Integer, value As Integer)
+                       dump(at) = CByte((value >> 8) And &HFF) : dump(at + 1) = CByte(value And &HFF)
+                   End Sub
+        Dim table = Sub(at As Integer, length As Integer, values As IEnumerable(Of Byte))
+                        word(at, dump.Count) : word(at + 4, length) : dump.AddRange(values)
+                    End Sub
+        Dim dates = Function(count As Integer, back As Func(Of Integer, Date)) Enumerable.Range(0, count).SelectMany(
+                        Function(k) {bcd(back(k).Year - 2000), bcd(back(k).Month), bcd(back(k).Day)})
+        Dim words = Function(count As Integer, value As Func(Of Integer, Integer)) Enumerable.Range(0, count).SelectMany(
+                        Function(i) {CByte((value(i) >> 8) And &HFF), CByte(value(i) And &HFF)})
+        table(14, 35, dates(35, Function(k) lastDay.AddDays(-k)))
+        table(20, 1680, words(1680, Function(i) 64 * (i \ 48) + i Mod 48))
+        table(26, 1680, words(1680, Function(i) If(i Mod 2 = 0, 10 + i \ 48, -(20 + i \ 48))))
+        table(38, 10, dates(10, Function(k) lastDay.AddDays(-k)))
+        table(32, 10, Enumerable.Range(0, 10).Select(Function(k) CByte(10 - k)))
+        table(44, 10, words(10, Function(k) 100 + 10 - k))
+        table(50, 10, words(10, Function(k) If(k Mod 2 = 0, 200 + 10 - k, -(20 + 10 - k))))
+        table(56, 10, dates(10, Function(k) lastDay.AddMonths(-k)))
+        table(62, 10, words(10, Function(k) 1000 * (10 - k)))
+        table(68, 10, words(10, Function(k) If(k Mod 2 = 0, 500 * (10 - k), -100 * (10 - k))))
+        dump(111) = bcd(23) : dump(112) = bcd(4) : dump(113) = bcd(1)
+        Return dump.ToArray()
+    End Function
+
     ''' <summary>The newest file in the working folder that fits the pattern.</summary>
     Function Newest(ByVal pattern As String) As String
         Return Directory.GetFiles(basUtil.WorkingDirectory, pattern).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()

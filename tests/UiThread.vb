@@ -85,6 +85,8 @@ Module UiThread
     End Sub
 
     Private Sub RunLoop()
+        ' The program runs on Japanese systems (the PMD47A conversion reads dates as yy/M/d).
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
         Dim handled As New Dictionary(Of Form, Func(Of Form, Boolean))
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick,

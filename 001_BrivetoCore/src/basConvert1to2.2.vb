@@ -505,7 +505,7 @@ Partial Module basConvert1to2
                             bytExistingData(645 + intCount * 12) = 0 '
                             strHex = Hex(bytInput(intCode2 + 1))
                             If Len(strHex) <> 2 Then strHex = "0" & strHex
-                            intBcuBuff1 = CShort("&H" & Hex(bytInput(intCode2)) & strHex)
+                            intBcuBuff1 = CInt("&H" & Hex(bytInput(intCode2)) & strHex)
 
                             intBcuBuff3 = &HFFFF
                             strHex = Hex(CShort(intBcuBuff1 Xor intBcuBuff3) + 1) 'complement
@@ -809,7 +809,7 @@ Partial Module basConvert1to2
                         bytExistingData(intCode2 - 24 * intLoop1 - 16) = 0 '
                         strHex = Hex(bytInput(intTopDayGA + (intLoop1 * 2) + 1)) 'start form LSB
                         If Len(strHex) <> 2 Then strHex = "0" & strHex 'two bytes
-                        intBcuBuff1 = CShort("&H" & Hex(bytInput(intTopDayGA + (intLoop1 * 2))) & strHex) 'get the analysis result as a signed Int
+                        intBcuBuff1 = CInt("&H" & Hex(bytInput(intTopDayGA + (intLoop1 * 2))) & strHex) 'get the analysis result as a signed Int
 
                         intBcuBuff3 = &HFFFF
                         strHex = Hex(CShort(intBcuBuff1 Xor intBcuBuff3) + 1)
@@ -1103,7 +1103,7 @@ Partial Module basConvert1to2
                         bytExistingData(intNoOfData - 28 * intLoop1 - 20) = 0 '
                         strHex = Hex(bytInput(intTopDaySK + (intLoop1 * 2) + 1)) 'put LSB first
                         If Len(strHex) <> 2 Then strHex = "0" & strHex 'two bytes
-                        intBcuBuff1 = CShort("&H" & Hex(bytInput(intTopDaySK + (intLoop1 * 2))) & strHex) 'get the milk amount as signed Int
+                        intBcuBuff1 = CInt("&H" & Hex(bytInput(intTopDaySK + (intLoop1 * 2))) & strHex) 'get the milk amount as signed Int
                         intBcuBuff3 = &HFFFF
                         strHex = Hex(CShort(intBcuBuff1 Xor intBcuBuff3) + 1)
                         If Len(strHex) <> 4 Then

@@ -42,7 +42,7 @@ Demical_Error:
 End Function
 Private Function ConvDemicalInt(ByRef strBinary As String) As Int16
     On Error GoTo Demical_Error
-    Dim nDemical As Byte 'Int32
+    Dim nDemical As Int32
     Dim i As Byte 'Int32
     nDemical = 0 'nDemical=0
     For i = 0 To CByte(Len(strBinary)) '0 To Len(strBinary)

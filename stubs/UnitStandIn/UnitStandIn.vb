@@ -10,7 +10,8 @@
 '   --hold PATH       the pty's slave, held open so that the program may close and reopen it
 '   --register COMn   registers the port under HKLM HARDWARE\DEVICEMAP\SERIALCOMM, as the unit's
 '                     driver would, while the unit runs
-'   --corrupt-block N serves block N of an EEPROM read with a wrong checksum
+'   --corrupt-block N serves block N of an EEPROM read (either kind) with a wrong checksum
+' An older unit's (PMD47A) text-framed read serves the image file as it is, whatever its size.
 Imports System.Security.Cryptography
 Imports System.Text
 Imports Microsoft.Win32
@@ -63,7 +64,7 @@ Module UnitStandIn
             Do
                 Dim first As Integer = ReadByte()
                 If first < 0 Then Exit Do
-                HandleFrame(CByte(first))
+                If first = &H2 Then HandleText() Else HandleFrame(CByte(first))
             Loop
         Catch ex As EndOfStreamException
         End Try
@@ -171,6 +172,64 @@ Module UnitStandIn
         Dim block As New List(Of Byte) From {CByte(mReadBlock And &HFF), CByte(mReadBlock >> 8)}
         block.AddRange(mReadImage.Skip(mReadBlock * 128).Take(128))
         Send(&H65, block.ToArray(), mReadBlock = mCorruptBlock)
+    End Sub
+
+    ''' <summary>
+    ''' An older unit's (PMD47A) text-framed read: STX, ASCII, ETX. The request "CMD1000FFFF" with
+    ''' its checksum in two hex digits is answered by an ACK and the header "CMD0100", the size in
+    ''' eight hex digits and a checksum; each ACK after that by the next 128-byte block
+    ''' [L][data][checksum], the last one followed at once by the end frame "CMD1001".
+    ''' </summary>
+    Private Sub HandleText()
+        Dim body As New List(Of Byte)
+        Do
+            Dim b As Byte = ReadBytes(1)(0)
+            If b = &H3 Then Exit Do
+            body.Add(b)
+        Loop
+        Dim text As String = Encoding.ASCII.GetString(body.ToArray())
+        If text.StartsWith("CMD1000FFFF") Then
+            Dim sum As Byte = Checksum(Encoding.ASCII.GetBytes(ChrW(2) & "CMD1000FFFF"))
+            If text.Substring(11) <> sum.ToString("X2") Then
+                Log("checksum error 02")
+                SendText(ChrW(&H15))
+                Return
+            End If
+            Log("text read")
+            mReadImage = File.ReadAllBytes(mImagePath)
+            mReadBlock = 0
+            SendText(ChrW(6), "CMD0100" & mReadImage.Length.ToString("X8"))
+        ElseIf mReadImage Is Nothing Then
+            Return
+        ElseIf text = ChrW(&H15) Then
+            Log("text read NAK")
+            mReadImage = Nothing
+        ElseIf mReadBlock * 128 >= mReadImage.Length Then
+            Log("text read end")
+            mReadImage = Nothing
+        Else
+            Dim block As New List(Of Byte)(mReadImage.Skip(mReadBlock * 128).Take(128))
+            block.Insert(0, CByte(block.Count))
+            block.Add(CByte(Checksum(block) Xor If(mReadBlock = mCorruptBlock, &HFF, 0)))
+            mReadBlock += 1
+            If mReadBlock * 128 >= mReadImage.Length Then block.AddRange(TextFrame("CMD1001"))
+            mOutput.Write(block.ToArray(), 0, block.Count)
+            mOutput.Flush()
+        End If
+    End Sub
+
+    ''' <summary>A text frame with its checksum in two hex digits: STX, the text, the digits, ETX.</summary>
+    Private Function TextFrame(ByVal text As String) As Byte()
+        Dim frame As Byte() = Encoding.ASCII.GetBytes(ChrW(2) & text)
+        Return frame.Concat(Encoding.ASCII.GetBytes(Checksum(frame).ToString("X2") & ChrW(3))).ToArray()
+    End Function
+
+    ''' <summary>An ACK or NAK [02][06|15][03], and a text frame after it in the same write.</summary>
+    Private Sub SendText(ByVal answer As Char, Optional ByVal text As String = Nothing)
+        Dim frame As New List(Of Byte) From {&H2, AscW(answer), &H3}
+        If text IsNot Nothing Then frame.AddRange(TextFrame(text))
+        mOutput.Write(frame.ToArray(), 0, frame.Count)
+        mOutput.Flush()
     End Sub
 
     ''' <summary>
