@@ -12,18 +12,24 @@ Public Class MaintenanceTests
 
     <Fact>
     Sub MaintenanceToolStartsOnItsTabWithItsColours()
-        UiThread.Run(
-            Sub()
-                Using frm As New VeltalorMainForm(True)
-                    frm.Show()
-                    UiThread.Pump()
-                    Assert.Null(frm.MainButton)
-                    Assert.Null(frm.MainPanel)
-                    Assert.True(frm.MaintenacePanel.Visible)
-                    Assert.Equal(Color.FromArgb(51, 51, 51), frm.MaintenacePanel.BackColor)
-                    Assert.Equal(4, frm.MaintenacePanel.cboConnectPoint.Items.Count)
-                End Using
-            End Sub)
+        Using unit As New Sample.Unit(Sample.Image(Sample.Table()))
+            UiThread.Run(
+                Sub()
+                    Using frm As New VeltalorMainForm(True)
+                        frm.Show()
+                        UiThread.Pump()
+                        ' the unit is attached: no box at the start, and the lamp says so
+                        Assert.Empty(UiThread.Shown)
+                        Assert.True(frm.ComState.Connected)
+                        Assert.Null(frm.MainButton)
+                        Assert.Null(frm.MainPanel)
+                        Assert.True(frm.MaintenacePanel.Visible)
+                        Assert.True(frm.MaintenanceButton.Width > frm.PowerManagementButton.Width)
+                        Assert.Equal(Color.FromArgb(51, 51, 51), frm.MaintenacePanel.BackColor)
+                        Assert.Equal(4, frm.MaintenacePanel.cboConnectPoint.Items.Count)
+                    End Using
+                End Sub)
+        End Using
     End Sub
 
     <Fact>

@@ -41,6 +41,7 @@ Public Class StartTests
                 frm.mnuVersion.PerformClick()
                 Assert.NotNull(copyright)
                 Assert.Equal(frmCopyright.SoftwareIconType.Main, copyright.SoftwareIcon)
+                Assert.Matches("^" & frm.FormTitle & "\r?\nVersion \d+\.\d+$", copyright.lblVersion.Text)
 
                 UiThread.Answer("No")
                 frm.mnuExit.PerformClick()

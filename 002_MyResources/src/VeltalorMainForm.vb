@@ -20,6 +20,9 @@ Public Class VeltalorMainForm
             btnMain = Nothing
             ucMain.Dispose()
             ucMain = Nothing
+            ' The tool starts on its own tab; the load only applies its colours, before the port opens.
+            ucMaintenance.Visible = True
+            SelectButton(btnMaintenance)
         Else
             Me.Text = "PCツール"
             btnMaintenance.Dispose()
@@ -165,6 +168,7 @@ Public Class VeltalorMainForm
 
     Private Sub mnuVersion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVersion.Click
         Using frm As New frmCopyright()
+            frm.SoftwareName = FormTitle
             If mMaintenance Then
                 frm.SoftwareIcon = frmCopyright.SoftwareIconType.Maintenance
             Else
