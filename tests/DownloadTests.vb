@@ -51,4 +51,18 @@ Public Class DownloadTests
                 End Sub)
         End Using
     End Sub
+
+    <Fact>
+    Sub TheDownloadDateComesBackUnderADateFormatEndingInTheDay()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sv-SE")
+        Try
+            Dim stored, read As Date
+            Assert.True(basRegistry.SetLastDownload(stored))
+            Assert.True(basRegistry.GetLastDownload(read))
+            Assert.Equal(Date.Today, read)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class

@@ -147,6 +147,20 @@ Public Class GraphTests
                     UiThread.Answer("OK")
                     Draw(frm.PowerManagementPanel, 1, "2024年", 10)
                     Assert.Equal("消費／目標　115,650円／2,976円", frm.PowerManagementPanel.lblTassei.Text)
+
+                    ' yen goals turned into kWh at a lower price stay within the four-digit box
+                    Dim kWh As String = Nothing
+                    UiThread.Answer(Function(f)
+                                        With CType(f, frmGoalSetting)
+                                            .ucGoalValue.optMoneyValue.Checked = True
+                                            .ucGoalValue.txtElectricCost(1).Text = "270000"
+                                            .ucElectricCost.txtUseElectricCost.Text = "1"
+                                            kWh = .ucGoalValue.txtElectricValue(1).Text
+                                        End With
+                                        Return UiThread.ClickButton(f, "キャンセル")
+                                    End Function)
+                    frm.PowerManagementPanel.btnSetting.PerformClick()
+                    Assert.Equal("9999", kWh)
                 End Using
             End Sub)
     End Sub
@@ -167,6 +181,30 @@ Public Class GraphTests
                     Assert.True(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
                     panel.chkMonthAppoint.Checked = False
                     Assert.True(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
+                End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>A year draws while some of its months are still marked empty (FF FF), and not when all are.</summary>
+    <Fact>
+    Sub AYearWithEmptyMonthsDrawsAndAYearWithNoneDoesNot()
+        DownloadedToday()
+        UiThread.Run(
+            Sub()
+                Using frm As New VeltalorMainForm(False)
+                    frm.Show()
+                    UiThread.Pump()
+                    frm.PowerManagementButton.PerformClick()
+                    LoadHistory(frm.FormLogic)
+                    Dim panel As ucElectric = frm.PowerManagementPanel
+                    panel.cmbGraphYear.SelectedItem = "2024年"
+                    panel.chkMonthAppoint.Checked = False
+                    For m As Integer = 0 To 10
+                        frm.FormLogic.MF2.YearData1year(24).YearData1year(m).Years = New Byte() {&HFF, &HFF}
+                    Next
+                    Assert.True(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
+                    frm.FormLogic.MF2.YearData1year(24).YearData1year(11).Years = New Byte() {&HFF, &HFF}
+                    Assert.False(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
                 End Using
             End Sub)
     End Sub

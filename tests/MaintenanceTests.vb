@@ -88,4 +88,45 @@ Public Class MaintenanceTests
                 End Sub)
         End Using
     End Sub
+
+    <Fact>
+    Sub AFirmwareUpdateThatTheUnitStopsAnsweringEndsInATimeout()
+        Using unit As New Sample.Unit(Sample.Image(Sample.Table()), "--silent 46")
+            UiThread.Run(
+                Sub()
+                    Using frm As New VeltalorMainForm(True)
+                        frm.Show()
+                        UiThread.Pump()
+                        Dim upload As String = Path.Combine(unit.Folder, "PMD47C_fw.bin")
+                        IO.File.WriteAllBytes(upload, New Byte() {6, &HA0, 9, 0}.Concat(New Byte(299) {}).ToArray())
+                        UiThread.Answer(Function(f) f.Controls.Cast(Of Control)().Any(Function(c) c.Text.Contains("タイムアウトエラー")) AndAlso UiThread.ClickButton(f, "OK"))
+                        Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_FIRMWARE_UPLOAD, upload)
+                        Assert.Equal(0, UiThread.Pending)
+                        Assert.False(IO.File.Exists(Path.Combine(unit.Folder, "firmware.bin")))
+                    End Using
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub AUnitBelowTheSupportedVersionGetsNoImage()
+        Dim image As Byte() = Sample.Image(Sample.Table())
+        Using unit As New Sample.Unit(image, "--version PMD47C\,0269")
+            UiThread.Run(
+                Sub()
+                    Using frm As New VeltalorMainForm(True)
+                        frm.Show()
+                        UiThread.Pump()
+                        Dim upload As String = Path.Combine(unit.Folder, "PMD47C_new.bin")
+                        IO.File.WriteAllBytes(upload, image)
+                        UiThread.Answer("OK")
+                        Execute(frm, Briveto.Core.My.Resources.ID_COMBO_CP_PMD47C, Briveto.Core.My.Resources.ID_COMBO_WORK_DATA_UPLOAD, upload)
+                        ' one box, the unsupported unit's; the unit was asked its version and got nothing more
+                        Assert.Single(UiThread.Shown)
+                        Assert.Contains("version", unit.Log())
+                        Assert.DoesNotContain(unit.Log(), Function(l) l.StartsWith("receive"))
+                    End Using
+                End Sub)
+        End Using
+    End Sub
 End Class

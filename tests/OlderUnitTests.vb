@@ -115,4 +115,56 @@ Public Class OlderUnitTests
         Assert.Equal(New Integer() {47, 20, 0}, ring(1632))
         Assert.Equal(New Integer() {0, 0, 10}, ring(1679))
     End Sub
+
+    ''' <summary>
+    ''' The month tables are searched by date, in whatever order they stand: the newest month's
+    ''' value goes to the month's running difference, and the newest month's and year's peaks
+    ''' (the tables at 74/80 and 86/92, years in BCD) to the latest values when they are current.
+    ''' </summary>
+    <Fact>
+    Sub PMD47ANewestMonthAndPeaksAreFoundByDate()
+        Dim dump As New List(Of Byte)(Sample.Pmd47aDump())
+        Dim word = Sub(at As Integer, value As Integer)
+                       dump(at) = CByte(value >> 8) : dump(at + 1) = CByte(value And &HFF)
+                   End Sub
+        ' the oldest month record becomes 2023-09, earlier than 2024-10 in year and in month
+        Dim months As Integer = dump(56) * 256 + dump(57)
+        dump(months + 18) = &H23 : dump(months + 19) = &H9
+        ' month peaks of 2024-09 and 2024-10, year peaks of 2023 and 2024
+        word(74, dump.Count) : word(78, 2) : word(80, dump.Count + 4) : word(84, 2)
+        word(86, dump.Count + 6) : word(90, 2) : word(92, dump.Count + 8)
+        dump.AddRange(New Byte() {&H24, &H9, &H24, &H10, 39, 40, &H23, &H24, 55, 66})
+        Dim eco2(32191) As Byte
+        Assert.Equal(0, basConvert1to2.EcoDataConvert1to2(dump.ToArray(), eco2))
+        Assert.Equal(New Byte() {&H10, &H27}, eco2.Skip(32168).Take(2).ToArray())
+        Assert.Equal(New Byte() {&H39, &H20}, eco2.Skip(30448).Take(2).ToArray())
+        Assert.Equal(40, eco2(612))
+        Assert.Equal(66, eco2(620))
+    End Sub
+
+    ''' <summary>
+    ''' An older unit's settings and totals come through the move and the update: the proxy
+    ''' address's four bytes, a month-before total of FF FF FF FF (-1), the error history, the
+    ''' volume and the attached devices.
+    ''' </summary>
+    <Fact>
+    Sub OlderSettingsKeepTheirAddressTotalsAndHistory()
+        Dim eco2(32191) As Byte
+        basConvert1to2.EcoDataConvert1to2(Sample.Pmd47aDump(), eco2)
+        eco2(549) = 192 : eco2(550) = 168 : eco2(551) = 0 : eco2(552) = 7
+        For i As Integer = 30424 To 30427
+            eco2(i) = &HFF
+        Next
+        Dim t As New basMainTable.Veltalor2_NewMiddleFile1_tbl
+        basConvert1to2.RecvDataMove(eco2, t)
+        Assert.Equal(New Byte() {192, 168, 0, 7}, t.LatestSetting.InternetSetting.ProxyServer)
+        Assert.Equal(-1, t.AddtionAmount_MonthBefore.AdditionGenerate_Day)
+        t.LatestSetting.PastError.ErrorDate(3).ErrorCoadDivide = 5
+        t.LatestSetting.SystemSetting.Volume = 2
+        t.LatestSetting.Trancemit(0).AttachDevice = 4
+        Dim updated As basMainTable.NewMiddleFile1_tbl = t.Update()
+        Assert.Equal(5, updated.LatestSetting.PastError.ErrorDate(3).ErrorCoadDivide)
+        Assert.Equal(2, updated.LatestSetting.SystemSetting.Volume)
+        Assert.Equal(4, updated.LatestSetting.Trancemit(0).AttachDevice)
+    End Sub
 End Class

@@ -56,8 +56,9 @@ Module Sample
     ''' <summary>
     ''' An older unit's (PMD47A) dump in the layout basConvert1to2.EcoDataConvert1to2 reads: a
     ''' header whose words at 14, 20, 26 … 68 (high byte first) give each table's start and, four
-    ''' bytes on, its length; dates as BCD bytes YY MM DD; values as 16-bit words, high byte
-    ''' first, signed where a day's net flow is bought (+) or sold (−); every table newest first.
+    ''' bytes on, its length; dates as BCD bytes YY MM DD, months as YY MM; values as 16-bit
+    ''' words, high byte first, signed where a day's net flow is bought (+) or sold (−); every
+    ''' table newest first.
     ''' The last day is 2024-10-10. Half hour s of the day k days back generates 64·k + s and nets
     ''' +10 + k (even s) or −(20 + k) (odd s). Days 2024-10-01..10 generate 100 + day and net
     ''' +200 + day (even days) or −(20 + day); months 2024-01..10 generate 1000 · month and net
@@ -84,7 +85,7 @@ Module Sample
         table(32, 10, Enumerable.Range(0, 10).Select(Function(k) CByte(10 - k)))
         table(44, 10, words(10, Function(k) 100 + 10 - k))
         table(50, 10, words(10, Function(k) If(k Mod 2 = 0, 200 + 10 - k, -(20 + 10 - k))))
-        table(56, 10, dates(10, Function(k) lastDay.AddMonths(-k)))
+        table(56, 10, Enumerable.Range(0, 10).SelectMany(Function(k) {bcd(2024 - 2000), bcd(10 - k)}))
         table(62, 10, words(10, Function(k) 1000 * (10 - k)))
         table(68, 10, words(10, Function(k) If(k Mod 2 = 0, 500 * (10 - k), -100 * (10 - k))))
         dump(111) = bcd(23) : dump(112) = bcd(4) : dump(113) = bcd(1)

@@ -15,6 +15,12 @@ Public Class SerialTests
     End Sub
 
     <Fact>
+    Sub SignedReadsAByteAsTwosComplement()
+        Assert.Equal(127S, basUtil.Signed(127))
+        Assert.Equal(-128S, basUtil.Signed(128))
+    End Sub
+
+    <Fact>
     Sub ABlockWithAWrongChecksumIsAnsweredWithNakAndNoFileIsWritten()
         Using unit As New Sample.Unit(Sample.Image(Sample.Table()), "--corrupt-block 3")
             UiThread.Run(

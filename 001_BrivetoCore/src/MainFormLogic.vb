@@ -324,7 +324,7 @@ Public Class MainFormLogic
             SetPortMonitor()
         End If
 
-        Return True
+        Return strVersion
     End Function
 
 

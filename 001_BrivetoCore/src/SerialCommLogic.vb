@@ -40,6 +40,7 @@ Public Class SerialCommLogic
     ''' including a port set through the Port property.
     ''' </summary>
     Private WithEvents mPort As SerialPort
+    Private mUARTError As UARTErrorException
 
     Public Sub New(port As SerialPort)
         Me.mPort = port
@@ -133,7 +134,9 @@ Public Class SerialCommLogic
 #Region " 返答受取 "
             Try
 
-                command = Receive()
+                ' The header is 19 bytes: STX, "CMD0100", the length in eight hex digits, the
+                ' checksum in two and ETX. It is awaited, as it may follow the ACK later.
+                command = Receive(19)
 
                 If command(0) = &H2 AndAlso command(4) = &H30 AndAlso command(5) = &H31 Then
                     '' OK
@@ -248,7 +251,8 @@ Public Class SerialCommLogic
 #Region " 終了アナウンス受取 "
 
                 '' データ受取が終わった状態で、終了通知を受け取る
-                command = Receive()
+                ' STX, "CMD1001", a two-digit checksum and ETX: 11 bytes, awaited.
+                command = Receive(11)
 
                 '' STX&H31&H30&H30&H31が終了を示す。 チェックサムは省略
                 If command(0) <> &H2 OrElse command(4) <> &H31 OrElse command(5) <> &H30 OrElse command(6) <> &H30 OrElse command(7) <> &H31 Then
@@ -559,7 +563,7 @@ Public Class SerialCommLogic
 
                 If bgWorker IsNot Nothing Then
                     '' 最大でも100%
-                    Dim progress = CInt((100 * (block + 1) * 128) \ content.Length)
+                    Dim progress = CInt((100 * (128 * block + size)) \ content.Length)
                     bgWorker.ReportProgress(progress)
                 End If
 
@@ -1159,6 +1163,7 @@ Public Class SerialCommLogic
                 Application.DoEvents()
             End While
 
+            If mUARTError IsNot Nothing Then Throw mUARTError
             mPort.Read(store, 0, length)
             Return store
 
@@ -1192,8 +1197,7 @@ Public Class SerialCommLogic
     End Function
 
     ''' <summary>
-    ''' Same as ReceiveImpl but with no deadline: it returns only once length bytes are
-    ''' buffered.
+    ''' Same as ReceiveImpl: mPort.ReadTimeout is the deadline for the whole wait.
     ''' </summary>
     Protected Function ReceiveOn(length As Integer) As Byte()
         If length < 0 Then
@@ -1205,9 +1209,14 @@ Public Class SerialCommLogic
         Dim store = New Byte(length - 1) {}
         Array.Clear(store, 0, length)
 
+        Dim sw = Stopwatch.StartNew()
         While mPort.BytesToRead < length
+            If sw.ElapsedMilliseconds > mPort.ReadTimeout Then
+                Throw New TimeoutException("読み取りタイムアウトが発生しました。")
+            End If
             Application.DoEvents()
         End While
+        If mUARTError IsNot Nothing Then Throw mUARTError
         mPort.Read(store, 0, length)
         Return store
     End Function
@@ -1277,11 +1286,12 @@ Public Class SerialCommLogic
     End Function
 
     ''' <summary>
-    ''' SerialPort raises ErrorReceived on its own thread, not on the thread running a transfer.
+    ''' SerialPort raises ErrorReceived on its own thread, not on the thread running a transfer,
+    ''' so the error is kept here and the transfer's next read throws it.
     ''' </summary>
     Private Sub mPort_ErrorReceived(sender As Object, e As SerialErrorReceivedEventArgs) Handles mPort.ErrorReceived
         '' UARTエラーに関しては検査しておく。
-        Throw New UARTErrorException(e.EventType)
+        mUARTError = New UARTErrorException(e.EventType)
     End Sub
 
 End Class

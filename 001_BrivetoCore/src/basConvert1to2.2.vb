@@ -881,7 +881,7 @@ Partial Module basConvert1to2
             'find the greatest value of bytA and bytC
             intGeneLoop = 0
             For intLoop1 = 0 To intMinLen - 1
-                If bytA(intGeneLoop) < bytA(intLoop1) And bytC(intGeneLoop) < bytC(intLoop1) Then
+                If bytA(intGeneLoop) < bytA(intLoop1) Or (bytA(intGeneLoop) = bytA(intLoop1) And bytC(intGeneLoop) < bytC(intLoop1)) Then
                     intGeneLoop = intLoop1
                 End If
             Next intLoop1
@@ -932,8 +932,8 @@ Partial Module basConvert1to2
         intNoOfData = 30447 + intMinLen * 28 'length of old style data
         For intGeneLoop = 0 To intMinLen - 1
             If CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 2)))) >= 0 Then 'not Milk data
-                strA = ConvBinary(CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 3)))) + 5)
-                strC = ConvBinary(CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 3) + 1))))
+                strA = ConvBinary(CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 2)))) + 5)
+                strC = ConvBinary(CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 2) + 1))))
                 strB = "00000"
 
                 If Len(strA) <> 7 Then
@@ -956,8 +956,8 @@ Partial Module basConvert1to2
                     Next intCell
                 End If
 
-                If bytExistingData(12) <> CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 3)))) + 5 Or _
-                   bytExistingData(13) <> CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 3) + 1))) Then
+                If bytExistingData(12) <> CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 2)))) + 5 Or _
+                   bytExistingData(13) <> CByte(Hex(bytInput(intTopDaySK + (intGeneLoop * 2) + 1))) Then
                     bytExistingData(intNoOfData - 28 * intGeneLoop - 27) = CByte("&H" & Left(strE, 2))
                     bytExistingData(intNoOfData - 28 * intGeneLoop - 26) = CByte("&H" & Right(strE, 2))
                     intGeneData = intGeneData + 1
@@ -965,13 +965,13 @@ Partial Module basConvert1to2
             End If
         Next intGeneLoop
 
-        'Find the earliest date value
+        'Find the latest date value: the current month, whose value goes to the month difference
         bytB = 0
         bytTemp2 = 0
         For intLoop1 = 0 To intMinLen - 1
-            If (CByte(Hex(bytInput(intTopDaySK + (bytB * 3)))) + 5 > CByte(Hex(bytInput(intTopDaySK + (intLoop1 * 3)))) + 5) And _
-                (CByte(Hex(bytInput(intTopDaySK + (bytB * 3) + 1))) > _
-                CByte(Hex(bytInput(intTopDaySK + (intLoop1 * 3) + 1)))) Then
+            If (CByte(Hex(bytInput(intTopDaySK + (bytB * 2)))) < CByte(Hex(bytInput(intTopDaySK + (intLoop1 * 2))))) Or _
+                (CByte(Hex(bytInput(intTopDaySK + (bytB * 2)))) = CByte(Hex(bytInput(intTopDaySK + (intLoop1 * 2)))) And _
+                CByte(Hex(bytInput(intTopDaySK + (bytB * 2) + 1))) < CByte(Hex(bytInput(intTopDaySK + (intLoop1 * 2) + 1)))) Then
                 bytB = intLoop1
             End If
         Next intLoop1
@@ -1160,7 +1160,7 @@ Partial Module basConvert1to2
 
         intGeneData = 0
         For intLoop1 = 0 To intMinLen - 1 'get the mid-gut dripper cleaning time data
-            bytF(intLoop1) = CByte("&H" & Hex(bytInput(intTopDaySK + intLoop1)))
+            bytF(intLoop1) = CByte(Hex(bytInput(intTopDaySK + intLoop1)))
         Next intLoop1
 
         For intLoop1 = 0 To intMinLen - 1 'find the last date mid-gut dripper cleaning 

@@ -363,7 +363,7 @@ Partial Module basConvert1to2
             bfMiddleFile1.LatestSetting.InternetSetting.SubnetMask(i) = CByte("&H" & Hex(bytInput(537 + i)))
             bfMiddleFile1.LatestSetting.InternetSetting.DefaultGateway(i) = CByte("&H" & Hex(bytInput(541 + i)))
             bfMiddleFile1.LatestSetting.InternetSetting.DNSServer(i) = CByte("&H" & Hex(bytInput(545 + i)))
-            bfMiddleFile1.LatestSetting.InternetSetting.ProxyServer(i) = CByte("&H" & Hex(bytInput(550)))
+            bfMiddleFile1.LatestSetting.InternetSetting.ProxyServer(i) = CByte("&H" & Hex(bytInput(549 + i)))
         Next
 
         '９４    インターネット設定   L-2 予備情報                                          
@@ -1414,8 +1414,8 @@ Partial Module basConvert1to2
         bfMiddleFile1.AddtionAmount_MonthBefore.AdditionGas_Day(1) = CByte("&H" & Hex(bytInput(30444)))
         bfMiddleFile1.AddtionAmount_MonthBefore.AdditionGas_Day(2) = CByte("&H" & Hex(bytInput(30445)))
 
-        bfMiddleFile1.AddtionAmount_MonthBefore.Reserve(0) = bytInput(30447)
-        bfMiddleFile1.AddtionAmount_MonthBefore.Reserve(1) = bytInput(30446)
+        bfMiddleFile1.AddtionAmount_MonthBefore.Reserve(0) = bytInput(30446)
+        bfMiddleFile1.AddtionAmount_MonthBefore.Reserve(1) = bytInput(30447)
 
         'Ｂ-35	5年追加量	30448	28バイト×60
         dtLast30min = "2000/1/1"

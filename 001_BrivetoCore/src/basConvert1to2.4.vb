@@ -81,8 +81,9 @@ Private Function calcDword2Long(ByRef bytInput() As Byte,
     If Len(BB) < 2 Then
         BB = "0" & BB
     End If
-    calcDword2Long = CInt(
-        "&H" & BB & CC & DD & strHex)
+    ' Read as a Long, then as a signed 32-bit value, so &H80000000 and above give negatives.
+    Dim dword As Long = CLng("&H" & BB & CC & DD & strHex)
+    calcDword2Long = CInt(If(dword > Int32.MaxValue, dword - 4294967296L, dword))
 End Function
 #End Region
 End Module

@@ -550,7 +550,8 @@ Public Module basCreateCSV
                     ' days earlier, lastHalfHour is 14:00, shiftCount is 28 and shifLength is 20.
                     ' Minutes that are not a multiple of 30 round down through integer division.
                     Dim shiftCount As Integer = 2 * lastHalfHour.Hour + lastHalfHour.Minute \ 30
-                    Dim shifLength As Integer = 48 - shiftCount
+                    ' At 23:30 the last row is a whole day, so it gets no padding.
+                    Dim shifLength As Integer = (48 - shiftCount) Mod 48
                     Dim addDay As Date = lastHalfHour.Date
                     ' DayData_35Day holds 35 * 48 = 1680 half-hour slots. The loop reads from the
                     ' highest index down to 0 while the dates go up, so index 1679 is written
@@ -1088,6 +1089,7 @@ Public Module basCreateCSV
                 Select Case mf1.Fw
                     Case 0 : strDisp = My.Resources.ID_CSV_PARENTS
                     Case 1 : strDisp = My.Resources.ID_CSV_CHILD
+                    Case Else : strDisp = My.Resources.ID_CSV_DATA_ERROR
                 End Select
                 object_CSV.WriteLinePair("F/W", strDisp)
 

@@ -898,6 +898,8 @@ Module basGraphDraw
 		Dim barFont As Font = Nothing
 		Dim barFormat As New StringFormat()
 		Dim imgatt As New ImageAttributes
+		' One bitmap for every icon: each resource read makes a new one.
+		Dim achievedIcon As Image = My.Resources.IMG_GRAPH_ACHIEVED
 		Dim upwardBar As New List(Of RectangleF)
 		Dim downwardBar As New List(Of RectangleF)
 		Dim goalLine As New List(Of PointF)
@@ -970,7 +972,7 @@ Module basGraphDraw
 							gp.ItemWidth - 2, _
 							CInt(1.2 * gp.GeoScale))
 
-						imageRecs.Add(basUtil.GetDrawRect(dr, My.Resources.IMG_GRAPH_ACHIEVED.Size, True))
+						imageRecs.Add(basUtil.GetDrawRect(dr, achievedIcon.Size, True))
 					End If
 
 					' 目標ライン
@@ -1009,11 +1011,11 @@ Module basGraphDraw
 			'達成アイコン
 			For Each r As Rectangle In imageRecs
 				g.DrawImage( _
-					My.Resources.IMG_GRAPH_ACHIEVED, _
+					achievedIcon, _
 					r, _
 					0, 0, _
-					My.Resources.IMG_GRAPH_ACHIEVED.Width, _
-					My.Resources.IMG_GRAPH_ACHIEVED.Height, _
+					achievedIcon.Width, _
+					achievedIcon.Height, _
 					GraphicsUnit.Pixel, _
 					imgatt)
 			Next
@@ -1029,6 +1031,9 @@ Module basGraphDraw
 			If bold2 IsNot Nothing Then bold2.Dispose()
 			If barBrush IsNot Nothing Then barBrush.Dispose()
 			If barFont IsNot Nothing Then barFont.Dispose()
+			barFormat.Dispose()
+			imgatt.Dispose()
+			achievedIcon.Dispose()
 		End Try
 	End Function
 #End Region

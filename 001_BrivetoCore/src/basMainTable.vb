@@ -1522,6 +1522,9 @@ Public Module basMainTable
                 For i = 0 To 2
                     .Reserve(i) = &HFF
                 Next i
+                For i = 0 To 49
+                    .ErrorDate(i) = ErrorDate(i).Copy()
+                Next i
             End With
 
             Return ret
@@ -1625,6 +1628,7 @@ Public Module basMainTable
                 .Model = Model
                 .SetiingState = SetiingState
                 .ShortAddress = ShortAddress
+                .AttachDevice = AttachDevice
                 Dim i As Integer
                 For i = 0 To 2
                     .Reserve(i) = &HFF
@@ -1714,6 +1718,7 @@ Public Module basMainTable
                 .Illumination = Illumination
                 .SellElectric_Scall = SellElectric_Scall
                 .BuyElectric_Scall = BuyElectric_Scall
+                .Volume = Volume
                 ' Contrast, showMode and ElectricPowerOffset have no old source and start at zero.
                 .Contrast = 0
                 .showMode = 0

@@ -119,9 +119,9 @@ Module basRegistry
                 Return False
             End If
 
-            ' A trailing "Z", "GMT", "+9" or "-05:30" is removed so Parse reads the text as a
-            ' plain local date.
-            str = Regex.Replace(str, "(Z|GMT|[+-]\d{1,2}(:\d\d)?)$", "")
+            ' A trailing "Z", "GMT", or "+9" or "-05:30" after a time is removed so Parse reads
+            ' the text as a plain local date; the "-15" ending a date such as 2024-10-15 stays.
+            str = Regex.Replace(str, "(Z|GMT|(?<=:\d\d)[+-]\d{1,2}(:\d\d)?)$", "")
 
             ' Parse uses the current culture, and SetLastDownload writes with that culture's "d"
             ' pattern. If the user's culture changes between the write and the read, Parse can

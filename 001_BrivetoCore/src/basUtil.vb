@@ -198,8 +198,8 @@ Public Module basUtil
     End Function
 
     Public Function Signed(ByVal base As Byte) As Short
-        If base < 127 Then Return base
-        Return CShort(base + 256)
+        If base < 128 Then Return base
+        Return CShort(base - 256)
     End Function
 #End Region
 

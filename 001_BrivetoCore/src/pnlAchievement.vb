@@ -98,6 +98,9 @@ Public Class pnlAchievement
         pe.Graphics.DrawImage(imgBack, New Rectangle(0, 0, Me.Width, Me.Height), _
             0, 0, imgBack.Width, imgBack.Height, _
             GraphicsUnit.Pixel, iattrBack)
+        ' Each resource read is a new bitmap, so it is released after this paint.
+        imgBack.Dispose()
+        iattrBack.Dispose()
         '-----------------------------------------------------------------
         '文字の描画
         Dim buff As String = ""
@@ -120,6 +123,7 @@ Public Class pnlAchievement
                 New RectangleF(0, 0, Me.Width, Me.Height \ 2), sf)
             pe.Graphics.DrawString(buff, Me.Font, sbrush, _
                 New RectangleF(0, Me.Height \ 2, Me.Width, Me.Height \ 2), sf)
+            sf.Dispose()
         End Using
     End Sub
 

@@ -61,16 +61,20 @@ Public Class pnlConnection
 
         ' Order matters: the fill covers the button face except a 4-pixel rim, then text, then
         ' the icon on top.
-        pe.Graphics.FillRectangle(New SolidBrush(Me.BackColor), _
-            Rectangle.Inflate(Me.ClientRectangle, -padding, -padding))
+        Using fill As New SolidBrush(Me.BackColor), text As New SolidBrush(Me.ForeColor), _
+            sf As New StringFormat With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
+            pe.Graphics.FillRectangle(fill, _
+                Rectangle.Inflate(Me.ClientRectangle, -padding, -padding))
 
-        '接続ステータスの描画
-        pe.Graphics.DrawString(message, Me.Font, New SolidBrush(Me.ForeColor), _
-            Rectangle.Inflate(Me.ClientRectangle, -padding, -padding), _
-            New StringFormat With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center})
+            '接続ステータスの描画
+            pe.Graphics.DrawString(message, Me.Font, text, _
+                Rectangle.Inflate(Me.ClientRectangle, -padding, -padding), sf)
+        End Using
 
         'ボタン図イメージの描画
         pe.Graphics.DrawImage(img, rect)
+        ' Each resource read is a new bitmap, so it is released after this paint.
+        img.Dispose()
 
     End Sub
 End Class

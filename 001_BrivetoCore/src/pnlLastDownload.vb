@@ -56,8 +56,7 @@ Public Class pnlLastDownload
 
         Dim showText As Boolean = True
 
-        ' Text is drawn inside Padding, but the fit test below measures against the full
-        ' client size.
+        ' Text is drawn inside Padding, and the fit test below measures against the same area.
         Dim rect As New Rectangle(Me.ClientRectangle.Left + Me.Padding.Left, _
                                   Me.ClientRectangle.Top + Me.Padding.Top, _
                                   Me.ClientRectangle.Width - Me.Padding.Left - Me.Padding.Right, _
@@ -78,12 +77,12 @@ Public Class pnlLastDownload
         Dim strOne As String = String.Concat(strFixed, strSep, strDate)
         Dim fontInUse As Font = Me.Font
         Dim szFont As Size
-        ' Shrinks the font until label, separator and date fit on one line within both client
+        ' Shrinks the font until label, separator and date fit on one line within both the padded
         ' width and height.
         While True
             szFont = TextRenderer.MeasureText(pe.Graphics, strOne, fontInUse)
-            If szFont.Width <= Me.ClientSize.Width Then
-                If szFont.Height <= Me.ClientSize.Height Then
+            If szFont.Width <= rect.Width Then
+                If szFont.Height <= rect.Height Then
                     Exit While
                 End If
             End If
@@ -116,6 +115,9 @@ Public Class pnlLastDownload
         Else
             ' When the text cannot fit at any size, the panel is left blank in BackColor.
             pe.Graphics.Clear(Me.BackColor)
+        End If
+        If fontInUse.Equals(Me.Font) = False Then
+            fontInUse.Dispose()
         End If
 
     End Sub

@@ -77,12 +77,13 @@ Public Class ucElectric
       End With
     Else
       With Me.MainFormLogic
-        ' In yearly mode, one empty month is enough to reject the whole year.
+        ' In yearly mode, one month with data is enough to draw the year.
         For imon As Integer = 0 To 11
-          If .MF2.YearData1year(tyi).YearData1year(imon).Years(0) = &HFF AndAlso .MF2.YearData1year(tyi).YearData1year(imon).Years(1) = &HFF Then
-            Return False
+          If Not (.MF2.YearData1year(tyi).YearData1year(imon).Years(0) = &HFF AndAlso .MF2.YearData1year(tyi).YearData1year(imon).Years(1) = &HFF) Then
+            Return True
           End If
         Next
+        Return False
       End With
     End If
     Return True
@@ -105,6 +106,8 @@ Public Class ucElectric
       Call basGraphDraw.CreateGraphParameter(iTarget, graphData, Me.Font, graphParams)
 
       If iTarget = basGraphDraw.GraphDrawTarget.Screen Then
+        If imgAxes IsNot Nothing Then imgAxes.Dispose()
+        If imgBars IsNot Nothing Then imgBars.Dispose()
         imgAxes = New Bitmap(600, 240)
         ' The bar image is 40 px wide per item, so 31 items give 1240 px, wider than the 600 px
         ' axes image.
@@ -145,6 +148,7 @@ Public Class ucElectric
         '*** イメージ反映
         ' 軸はハコのpbxのPaintイベント
         Me.pbxGraph.Invalidate()  ' 軸
+        If Me.pbxLegends.Image IsNot Nothing Then Me.pbxLegends.Image.Dispose()
         Me.pbxLegends.Image = imgLegend ' 凡例
 
         '******************************************************************************
@@ -183,6 +187,7 @@ Public Class ucElectric
       Else
 
         ' イメージ作成
+        If imgPrint IsNot Nothing Then imgPrint.Dispose()
         imgPrint = New Bitmap(2100, 720)
 
         '*** イメージに描画
@@ -310,6 +315,7 @@ Public Class ucElectric
     Dim frm As New frmGoalSetting()
     frm.GraphCondition = Me.MainFormLogic.GraphCondition
     frm.ShowDialog()
+    frm.Dispose()
   End Sub
 
   Public Sub PrintGraph()
@@ -494,6 +500,7 @@ Public Class ucElectric
         .DrawString(tY, tfont, Brushes.Black, 500, 0)
         .DrawString("年", tfont, Brushes.Black, 530, 0)
       End If
+      tfont.Dispose()
 
     End With
   End Sub

@@ -165,7 +165,8 @@ Public Class ucGoalValue
         Else
             For x As Integer = 1 To 12
                 '四捨五入する。小数点以下は切り捨てでもよい
-                Me(x).Text = CStr(Math.Round(CInt(Me.txtElectricCost(x).Text) / newConsumeCost))
+                ' Capped at 9999 for the four-digit kWh box, as in the cost handlers.
+                Me(x).Text = CStr(Math.Min(9999, CInt(Math.Round(CInt(Me.txtElectricCost(x).Text) / newConsumeCost))))
             Next
         End If
         mInit = False

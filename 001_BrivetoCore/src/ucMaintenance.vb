@@ -164,7 +164,7 @@ Public Class ucMaintenance
             Return
         End Try
         ' ファイルチェック（超簡単）
-        If eepData(0) <> 3 Then
+        If eepData.Length = 0 OrElse eepData(0) <> 3 Then
             MessageBox.Show("ファイル形式が異なります。ファイル形式を確認してください。",
                             My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return

@@ -317,6 +317,9 @@ Public Class ucPicture
                 ' The overlay is drawn at its own pixel size from the top-left corner, not scaled
                 ' to the control.
                 .DrawImage(overlayImage, New Rectangle(0, 0, overlayImage.Width, overlayImage.Height), 0, 0, overlayImage.Width, overlayImage.Height, GraphicsUnit.Pixel, ia)
+                ' Each paint makes a new ImageAttributes and reads a new bitmap from the resources.
+                ia.Dispose()
+                overlayImage.Dispose()
             End If
         End With
     End Sub

@@ -11,6 +11,7 @@
 '   --register COMn   registers the port under HKLM HARDWARE\DEVICEMAP\SERIALCOMM, as the unit's
 '                     driver would, while the unit runs
 '   --corrupt-block N serves block N of an EEPROM read (either kind) with a wrong checksum
+'   --silent CMD      answers the header of transfer CMD (hex: 45, 46, 4B) but none of its blocks
 ' An older unit's (PMD47A) text-framed read serves the image file as it is, whatever its size.
 Imports System.Security.Cryptography
 Imports System.Text
@@ -26,6 +27,7 @@ Module UnitStandIn
     Private mVersion As String = "PMD47C,0270"
     Private mMonitor As String = "0100"
     Private mCorruptBlock As Integer = -1
+    Private mSilent As Integer = -1
     Private mLastByte As Date = Date.MinValue
 
     ' transfer in progress: the command it belongs to, the bytes expected and received so far
@@ -46,6 +48,7 @@ Module UnitStandIn
                 Case "--version" : mVersion = args(i + 1)
                 Case "--monitor" : mMonitor = args(i + 1)
                 Case "--corrupt-block" : mCorruptBlock = CInt(args(i + 1))
+                Case "--silent" : mSilent = Convert.ToInt32(args(i + 1), 16)
                 Case "--hold" : hold = New FileStream(args(i + 1), FileMode.Open, FileAccess.Read)
                 Case "--register" : port = args(i + 1)
             End Select
@@ -176,9 +179,10 @@ Module UnitStandIn
 
     ''' <summary>
     ''' An older unit's (PMD47A) text-framed read: STX, ASCII, ETX. The request "CMD1000FFFF" with
-    ''' its checksum in two hex digits is answered by an ACK and the header "CMD0100", the size in
-    ''' eight hex digits and a checksum; each ACK after that by the next 128-byte block
-    ''' [L][data][checksum], the last one followed at once by the end frame "CMD1001".
+    ''' its checksum in two hex digits is answered by an ACK and, a moment later, the header
+    ''' "CMD0100", the size in eight hex digits and a checksum; each ACK after that by the next
+    ''' 128-byte block [L][data][checksum], the last one followed a moment later by the end frame
+    ''' "CMD1001".
     ''' </summary>
     Private Sub HandleText()
         Dim body As New List(Of Byte)
@@ -212,9 +216,9 @@ Module UnitStandIn
             block.Insert(0, CByte(block.Count))
             block.Add(CByte(Checksum(block) Xor If(mReadBlock = mCorruptBlock, &HFF, 0)))
             mReadBlock += 1
-            If mReadBlock * 128 >= mReadImage.Length Then block.AddRange(TextFrame("CMD1001"))
             mOutput.Write(block.ToArray(), 0, block.Count)
             mOutput.Flush()
+            If mReadBlock * 128 >= mReadImage.Length Then Later(TextFrame("CMD1001"))
         End If
     End Sub
 
@@ -224,11 +228,17 @@ Module UnitStandIn
         Return frame.Concat(Encoding.ASCII.GetBytes(Checksum(frame).ToString("X2") & ChrW(3))).ToArray()
     End Function
 
-    ''' <summary>An ACK or NAK [02][06|15][03], and a text frame after it in the same write.</summary>
+    ''' <summary>An ACK or NAK [02][06|15][03], and a text frame a moment after it.</summary>
     Private Sub SendText(ByVal answer As Char, Optional ByVal text As String = Nothing)
-        Dim frame As New List(Of Byte) From {&H2, AscW(answer), &H3}
-        If text IsNot Nothing Then frame.AddRange(TextFrame(text))
-        mOutput.Write(frame.ToArray(), 0, frame.Count)
+        mOutput.Write(New Byte() {&H2, CByte(AscW(answer)), &H3}, 0, 3)
+        mOutput.Flush()
+        If text IsNot Nothing Then Later(TextFrame(text))
+    End Sub
+
+    ''' <summary>Sends the bytes after a pause, as a unit that takes its time to answer.</summary>
+    Private Sub Later(ByVal frame As Byte())
+        Threading.Thread.Sleep(100)
+        mOutput.Write(frame, 0, frame.Length)
         mOutput.Flush()
     End Sub
 
@@ -251,6 +261,8 @@ Module UnitStandIn
             End Select
             Log(String.Format("receive {0:X2} {1} bytes", cmd, mTransferLength))
             Ack(cmd)
+        ElseIf cmd = mSilent Then
+            Return
         Else
             mTransfer.Write(payload, 2, payload.Length - 2)
             Ack(cmd)
