@@ -30,7 +30,7 @@ export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$HOME/.mono/machine-registry}" 
 export LANG=ja_JP.UTF-8
 rm -f "$app/COM3"
 socat PTY,link="$app/COM3",raw,echo=0 \
-  EXEC:"mono $here/UnitStandIn/bin/Debug/net48/UnitStandIn.exe --image $image --out $out --hold $app/COM3 --register COM3 ${unit_args[*]:-}" &
+  EXEC:"mono $here/UnitStandIn/bin/Debug/net48/UnitStandIn.exe --image $image --out $out --hold $app/COM3 --register COM3 ${unit_args[*]//,/\\,}" &
 unit=$!
 trap 'kill $unit 2>/dev/null || true' EXIT
 for _ in $(seq 50); do [ -e "$app/COM3" ] && break; sleep 0.1; done

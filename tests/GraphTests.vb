@@ -165,8 +165,12 @@ Public Class GraphTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The combo's last years draw; so does a year while some of its months are still marked
+    ''' empty (FF FF), and not once all twelve are.
+    ''' </summary>
     <Fact>
-    Sub TheLastYearsOfTheComboDraw()
+    Sub TheLastYearsOfTheComboAndYearsWithEmptyMonthsDraw()
         DownloadedToday()
         UiThread.Run(
             Sub()
@@ -181,24 +185,8 @@ Public Class GraphTests
                     Assert.True(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
                     panel.chkMonthAppoint.Checked = False
                     Assert.True(panel.DrawGraph(basGraphDraw.GraphDrawTarget.Screen))
-                End Using
-            End Sub)
-    End Sub
 
-    ''' <summary>A year draws while some of its months are still marked empty (FF FF), and not when all are.</summary>
-    <Fact>
-    Sub AYearWithEmptyMonthsDrawsAndAYearWithNoneDoesNot()
-        DownloadedToday()
-        UiThread.Run(
-            Sub()
-                Using frm As New VeltalorMainForm(False)
-                    frm.Show()
-                    UiThread.Pump()
-                    frm.PowerManagementButton.PerformClick()
-                    LoadHistory(frm.FormLogic)
-                    Dim panel As ucElectric = frm.PowerManagementPanel
                     panel.cmbGraphYear.SelectedItem = "2024年"
-                    panel.chkMonthAppoint.Checked = False
                     For m As Integer = 0 To 10
                         frm.FormLogic.MF2.YearData1year(24).YearData1year(m).Years = New Byte() {&HFF, &HFF}
                     Next
