@@ -1200,25 +1200,7 @@ Public Class SerialCommLogic
     ''' Same as ReceiveImpl: mPort.ReadTimeout is the deadline for the whole wait.
     ''' </summary>
     Protected Function ReceiveOn(length As Integer) As Byte()
-        If length < 0 Then
-            Throw New ArgumentOutOfRangeException("length", "負の長さは指定できません")
-        ElseIf length = 0 Then
-            Return New Byte() {}
-        End If
-
-        Dim store = New Byte(length - 1) {}
-        Array.Clear(store, 0, length)
-
-        Dim sw = Stopwatch.StartNew()
-        While mPort.BytesToRead < length
-            If sw.ElapsedMilliseconds > mPort.ReadTimeout Then
-                Throw New TimeoutException("読み取りタイムアウトが発生しました。")
-            End If
-            Application.DoEvents()
-        End While
-        If mUARTError IsNot Nothing Then Throw mUARTError
-        mPort.Read(store, 0, length)
-        Return store
+        Return ReceiveImpl(length)
     End Function
 
     ''' <summary>
