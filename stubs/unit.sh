@@ -23,8 +23,8 @@ done
 mkdir -p "$out"
 [ -n "$image" ] || image="$out/eeprom.bin"
 make -s -C "$here"
-dotnet build "$top/002_MyResources/src/App.vbproj" -nologo -v q
-app="$top/002_MyResources/src/bin/Debug/net48"
+dotnet build "$top/Briveto.Application/src/App.vbproj" -nologo -v q
+app="$top/Briveto.Application/src/bin/Debug/net48"
 export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$HOME/.mono/machine-registry}" MONO_IOMAP=all
 # the program is made for Japanese systems: the PMD47A conversion reads dates as yy/M/d
 export LANG=ja_JP.UTF-8
