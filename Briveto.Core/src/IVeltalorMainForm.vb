@@ -1,4 +1,3 @@
-Imports Briveto.Core.View
 Imports System.IO.Ports
 
 ''' <summary>

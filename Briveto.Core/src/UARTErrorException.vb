@@ -1,8 +1,5 @@
-Imports System
 Imports System.IO.Ports
-Imports System.Timers
 
-#If (True) Then
 ''' <summary>
 ''' Serial-link fault that carries the SerialError kind for callers to branch on.
 ''' </summary>
@@ -20,5 +17,4 @@ Public Class UARTErrorException : Inherits Exception
             Return mErrorType
         End Get
     End Property
-End Class ' *** End of Class  *** End of Class
-#End If
+End Class

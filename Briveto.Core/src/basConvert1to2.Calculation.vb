@@ -59,7 +59,7 @@ End Function
 ''' </summary>
 Private Function calcDword2Long(ByRef bytInput() As Byte,
                                  ByRef index As Int32) As Int32 'Long
-    Dim AA, BB, CC, DD As String
+    Dim BB, CC, DD As String
     Dim strHex As String
     '2005.9.1変更---->
     'Byte型のデータを足してもよいのだろうか??

@@ -1,5 +1,4 @@
 Imports Briveto.Core.basMainTable
-Imports Briveto.Core.Common_object.NEEPROMParam_latest
 
 Public Module basCreateCSV
     ''' <summary>
