@@ -30,8 +30,7 @@ Public Class SerialCommLogic
     '' マクロ
     Private Const ANSWER_ACK As Byte = 6
     ''' <summary>
-    ''' These are the ASCII ACK (0x06) and NAK (0x15) values. The literals &amp;H6 and &amp;H15
-    ''' in the frames carry the same values.
+    ''' These are the ASCII ACK (0x06) and NAK (0x15) values.
     ''' </summary>
     Private Const ANSWER_NAK As Byte = 21
 
@@ -102,19 +101,19 @@ Public Class SerialCommLogic
 
             '' 特殊なマクロを手計算で確認しながら作成
             '' まず、チェックサム計算部分の文字列
-            Dim checksums = ChrW(2) & "CMD1000FFFF"
+            Dim request = ChrW(2) & "CMD1000FFFF"
             ' The checksum covers STX and the ASCII command and is appended as two uppercase
             ' hex digits before ETX, giving a 15-byte frame.
-            command = Encoding.ASCII.GetBytes(ChrW(2) & "CMD1000FFFF")
+            command = Encoding.ASCII.GetBytes(request)
 
             '' 続いて、計算部を数値に
-            Dim checksum = CalcChecksum(command, 0, checksums.Length - 1)
+            Dim checksum = CalcChecksum(command, 0, request.Length - 1)
 
             '' 数値を16進数文字列に
             Dim checksumstring = checksum.ToString("X2")
 
             '' 一まとめにしたものを送信
-            command = System.Text.Encoding.ASCII.GetBytes(checksums & checksumstring & ChrW(3))
+            command = Encoding.ASCII.GetBytes(request & checksumstring & ChrW(3))
 
             '' 送信
             Send(command)
@@ -124,7 +123,7 @@ Public Class SerialCommLogic
 
             '' [STX][ACK][ETX]が戻ってくればOK.
             command = Receive(3)
-            If command(0) = &H2 AndAlso command(1) = &H6 AndAlso command(2) = &H3 Then
+            If command(0) = &H2 AndAlso command(1) = ANSWER_ACK AndAlso command(2) = &H3 Then
                 '' OK
             Else
                 Throw New CommandErrorException("受信コマンド無効(送信要求応答)")
@@ -176,19 +175,19 @@ Public Class SerialCommLogic
             ' The NAK goes out before rethrowing, so the device learns the header was
             ' rejected.
             If lastException IsNot Nothing Then
-                command = New Byte() {&H2, &H15, &H3}
+                command = New Byte() {&H2, ANSWER_NAK, &H3}
                 Send(command)
                 Throw lastException
             End If
             '' Ack
-            command = New Byte() {&H2, &H6, &H3}
+            command = New Byte() {&H2, ANSWER_ACK, &H3}
             Send(command)
 #End Region
 
 #Region " データ受取 "
 
             '' データ受取開始
-            Using earea As New MemoryStream
+            Using received As New MemoryStream
                 Do
                     Try
 
@@ -207,7 +206,7 @@ Public Class SerialCommLogic
                             Throw New CommandErrorException("受信コマンド無効(ブロックデータ)")
                         End If
 
-                        earea.Write(command, 1, command.Length - 2)
+                        received.Write(command, 1, command.Length - 2)
 
                     Catch ex As ChecksumErrorException
                         lastException = ex
@@ -221,30 +220,30 @@ Public Class SerialCommLogic
                     If bgWorker IsNot Nothing AndAlso bgWorker.CancellationPending Then
                         e.Cancel = True
                         '' NakをEcono2へ。
-                        command = New Byte() {&H2, &H15, &H3}
+                        command = New Byte() {&H2, ANSWER_NAK, &H3}
                         Send(command)
                         Return New Byte() {}
                     Else
                         '' エラー確認
                         If lastException IsNot Nothing Then
                             '' NakをEcono2へ。
-                            command = New Byte() {&H2, &H15, &H3}
+                            command = New Byte() {&H2, ANSWER_NAK, &H3}
                             Send(command)
                             Throw lastException
                         Else
                             '' Ackをエコノ2へ。
-                            command = New Byte() {&H2, &H6, &H3}
+                            command = New Byte() {&H2, ANSWER_ACK, &H3}
                             Send(command)
 
                             If bgWorker IsNot Nothing Then
                                 '' 最大でも100%
-                                Dim progress = CInt((100 * earea.Length) \ expected)
+                                Dim progress = CInt((100 * received.Length) \ expected)
                                 bgWorker.ReportProgress(progress)
                             End If
                         End If
                     End If
 
-                Loop While earea.Length < expected
+                Loop While received.Length < expected
 
 #End Region
 
@@ -264,7 +263,7 @@ Public Class SerialCommLogic
                     bgWorker.ReportProgress(100)
                 End If
 
-                Return earea.ToArray()
+                Return received.ToArray()
 
 #End Region
 
@@ -333,7 +332,7 @@ Public Class SerialCommLogic
 #Region " 送信 "
             ' Request [65][00][sum]. Index 2 is still zero when the checksum is taken, so it
             ' adds nothing to the sum.
-            command = New Byte(2) {&H65, &H0, &H0}
+            command = New Byte(2) {COMMAND_EEPROM_READ, &H0, &H0}
             command(2) = CalcChecksum(command, 0, 2)
 
             '' 送信
@@ -344,7 +343,7 @@ Public Class SerialCommLogic
 
             command = Receive(5)
             '' 頭の2文字がokなら前向処理へ。
-            If command(0) = &H65 AndAlso command(1) = &H2 Then
+            If command(0) = COMMAND_EEPROM_READ AndAlso command(1) = &H2 Then
                 '' OK
             Else
                 Throw New CommandErrorException("受信コマンド無効(容量通知)")
@@ -362,7 +361,7 @@ Public Class SerialCommLogic
             End If
 
             '' データ受取開始
-            Using earea As New MemoryStream
+            Using received As New MemoryStream
 
                 For index As Integer = 0 To expected - 1
 
@@ -378,7 +377,7 @@ Public Class SerialCommLogic
                         ' the loop counter, so a skipped or repeated block is rejected.
                         command = Receive(133)
                         '' 頭の４文字がokなら前向処理へ。
-                        If command(0) = &H65 AndAlso command(1) = &H82 AndAlso index = command(2) + 256 * command(3) Then
+                        If command(0) = COMMAND_EEPROM_READ AndAlso command(1) = &H82 AndAlso index = command(2) + 256 * command(3) Then
                             '' OK
                         Else
                             Throw New CommandErrorException("受信コマンド無効(ブロックデータ)")
@@ -396,12 +395,12 @@ Public Class SerialCommLogic
 
                     '' 毎度書き込む。
                     '' ただし先頭の４文字は含めないように
-                    earea.Write(command, 4, 128)
+                    received.Write(command, 4, 128)
 
                     If bgWorker IsNot Nothing AndAlso bgWorker.CancellationPending Then
                         e.Cancel = True
                         '' NakをEcono2へ。
-                        command = New Byte() {&H65, &H1, &H15, &H0}
+                        command = New Byte() {COMMAND_EEPROM_READ, &H1, ANSWER_NAK, &H0}
                         ' Reply [65][01][ACK or NAK][sum], with the sum covering the first
                         ' three bytes.
                         command(3) = CalcChecksum(command, 0, 2)
@@ -412,13 +411,13 @@ Public Class SerialCommLogic
                         '' エラー確認
                         If lastException IsNot Nothing Then
                             '' NakをEcono2へ。
-                            command = New Byte() {&H65, &H1, &H15, &H0}
+                            command = New Byte() {COMMAND_EEPROM_READ, &H1, ANSWER_NAK, &H0}
                             command(3) = CalcChecksum(command, 0, 2)
                             Send(command)
                             Throw lastException
                         Else
                             '' Ackをエコノ2へ。
-                            command = New Byte() {&H65, &H1, &H6, &H0}
+                            command = New Byte() {COMMAND_EEPROM_READ, &H1, ANSWER_ACK, &H0}
                             command(3) = CalcChecksum(command, 0, 2)
                             Send(command)
                             If bgWorker IsNot Nothing Then
@@ -433,7 +432,7 @@ Public Class SerialCommLogic
                 If bgWorker IsNot Nothing Then
                     bgWorker.ReportProgress(100)
                 End If
-                Return earea.ToArray()
+                Return received.ToArray()
 
             End Using
 #End Region
@@ -535,7 +534,7 @@ Public Class SerialCommLogic
                 command = New Byte(4 + size) {}
                 Array.Clear(command, 0, command.Length)
 
-                command(0) = &H45
+                command(0) = COMMAND_EEPROM_WRITE
                 command(1) = CByte(2 + size)
                 command(2) = CByte(block And &HFF)
                 command(3) = CByte((block >> 8) And &HFF)
@@ -550,7 +549,7 @@ Public Class SerialCommLogic
                 Me.Port.ReadTimeout = 500
                 command = Receive(4)
                 '' 先頭２文字がWriteリプライ:&H45, &H1 なら受付OK.
-                If command(0) <> &H45 OrElse command(1) <> &H1 Then
+                If command(0) <> COMMAND_EEPROM_WRITE OrElse command(1) <> &H1 Then
                     Throw New CommandErrorException("受信コマンド無効(ブロック送信応答)")
                 End If
                 '' ACKならEEPROM受け取り開始OK.
@@ -574,7 +573,7 @@ Public Class SerialCommLogic
             '' 返答
             command = Receive(4)
             '' 先頭２文字がWrite終了リプライ:&H45, &H1 なら受付OK.
-            If command(0) <> &H45 OrElse command(1) <> &H1 Then
+            If command(0) <> COMMAND_EEPROM_WRITE OrElse command(1) <> &H1 Then
                 Throw New CommandErrorException("受信コマンド無効(結果応答)")
             End If
             '' ACKならEEPROM受け取り開始OK.
@@ -655,15 +654,15 @@ Public Class SerialCommLogic
             End If
 
             '' ファームウェアの前に32byteのMD5ハッシュが付与される
-            Dim conext = New Byte(content.Length + &H1F) {}
-            Array.Copy(hash, conext, hash.Length)
-            Array.Copy(content, 0, conext, &H20, content.Length)
+            Dim hashedContent = New Byte(content.Length + &H1F) {}
+            Array.Copy(hash, hashedContent, hash.Length)
+            Array.Copy(content, 0, hashedContent, &H20, content.Length)
 
             '' コマンド
             Dim command As Byte()
-            Dim blocks = CInt(Math.Ceiling(conext.Length / 128))
+            Dim blocks = CInt(Math.Ceiling(hashedContent.Length / 128))
             command = New Byte(6) {}
-            command(0) = 70
+            command(0) = COMMAND_FIRMWARE_UPDATE
             command(1) = 4
             command(2) = &H0
             command(3) = &H0
@@ -672,10 +671,10 @@ Public Class SerialCommLogic
             command(6) = &H0
             ' The total length, including the 32 hash bytes, goes little-endian into bytes
             ' 2..5.
-            command(2) = CByte(conext.Length And &HFF)
-            command(3) = CByte((conext.Length >> 8) And &HFF)
-            command(4) = CByte((conext.Length >> 16) And &HFF)
-            command(5) = CByte((conext.Length >> 24) And &HFF)
+            command(2) = CByte(hashedContent.Length And &HFF)
+            command(3) = CByte((hashedContent.Length >> 8) And &HFF)
+            command(4) = CByte((hashedContent.Length >> 16) And &HFF)
+            command(5) = CByte((hashedContent.Length >> 24) And &HFF)
             command(6) = CalcChecksum(command, 0, 5)
 
             '' 送信
@@ -685,7 +684,7 @@ Public Class SerialCommLogic
             mPort.ReadTimeout = 500
             command = Receive(4)
             '' [46H][0x1][ACK][SUM]なら受付OK.
-            If command(0) <> &H46 OrElse command(1) <> &H1 Then
+            If command(0) <> COMMAND_FIRMWARE_UPDATE OrElse command(1) <> &H1 Then
                 Throw New CommandErrorException("受信コマンド無効(開始応答)")
             End If
             '' ACKなら受付OK.
@@ -713,12 +712,12 @@ Public Class SerialCommLogic
                 End If
 
                 '' [46H][NUM][ID][DATA1]...[DATA128][SUM]
-                Dim size = Math.Min(conext.Length - 128 * block, 128)
+                Dim size = Math.Min(hashedContent.Length - 128 * block, 128)
                 command = New Byte(4 + size) {}
                 Array.Clear(command, 0, command.Length)
 
                 '' ファームウェア書き込み命令
-                command(0) = 70
+                command(0) = COMMAND_FIRMWARE_UPDATE
 
                 '' size作成
                 command(1) = CByte(2 + size)
@@ -726,7 +725,7 @@ Public Class SerialCommLogic
                 ' The block index travels in two bytes.
                 command(2) = CByte(block And &HFF)
                 command(3) = CByte((block >> 8) And &HFF)
-                Array.Copy(conext, 128 * block, command, 4, size)
+                Array.Copy(hashedContent, 128 * block, command, 4, size)
 
                 command(command.Length - 1) = CalcChecksum(command, 0, command.Length - 2)
 
@@ -741,7 +740,7 @@ Public Class SerialCommLogic
                 End If
                 command = ReceiveOn(4)
                 '' [46H][1][ACK][SUM]なら受付OK.
-                If command(0) <> 70 OrElse command(1) <> 1 Then
+                If command(0) <> COMMAND_FIRMWARE_UPDATE OrElse command(1) <> 1 Then
                     Throw New CommandErrorException("受信コマンド無効(ブロック送信応答)")
                 End If
                 '' ACKならEEPROM受け取り開始OK.
@@ -758,7 +757,7 @@ Public Class SerialCommLogic
             Me.Port.ReadTimeout = 60000
             command = ReceiveOn(4)
             '' [0x46][1][ACK][SUM]なら受付OK.
-            If command(0) <> 70 OrElse command(1) <> 1 Then
+            If command(0) <> COMMAND_FIRMWARE_UPDATE OrElse command(1) <> 1 Then
                 Throw New CommandErrorException("受信コマンド無効(結果応答)")
             End If
             '' ACKならEEPROM受け取り開始OK.
@@ -877,7 +876,7 @@ Public Class SerialCommLogic
 
             Dim command As Byte()
             command = New Byte(7) {}
-            command(0) = &H4B
+            command(0) = COMMAND_CHANGE_PICTURE
             command(1) = &H5
             command(2) = &H0
             command(3) = &H0
@@ -900,7 +899,7 @@ Public Class SerialCommLogic
             mPort.ReadTimeout = 500
             command = Receive(4)
             '' [4BH][0x1][ACK][SUM]なら受付OK.
-            If command(0) <> &H4B OrElse command(1) <> &H1 Then
+            If command(0) <> COMMAND_CHANGE_PICTURE OrElse command(1) <> &H1 Then
                 Throw New CommandErrorException("受信コマンド無効(開始応答)")
             End If
             '' ACKなら受付OK.
@@ -934,7 +933,7 @@ Public Class SerialCommLogic
                 command = New Byte(4 + size) {}
                 Array.Clear(command, 0, command.Length)
 
-                command(0) = &H4B
+                command(0) = COMMAND_CHANGE_PICTURE
                 command(1) = CByte(2 + size)
                 command(2) = CByte(block And &HFF)
                 command(3) = CByte((block >> 8) And &HFF)
@@ -949,7 +948,7 @@ Public Class SerialCommLogic
                 Me.Port.ReadTimeout = 500
                 command = Receive(4)
                 '' [4BH][1][ACK][SUM]なら受付OK.
-                If command(0) <> &H4B OrElse command(1) <> &H1 Then
+                If command(0) <> COMMAND_CHANGE_PICTURE OrElse command(1) <> &H1 Then
                     Throw New CommandErrorException("受信コマンド無効(ブロック送信応答)")
                 End If
                 '' ACKならEEPROM受け取り開始OK.
@@ -966,7 +965,7 @@ Public Class SerialCommLogic
             Me.Port.ReadTimeout = 5000
             command = Receive(4)
             '' [4BH][1][ACK][SUM]なら受付OK.
-            If command(0) <> &H4B OrElse command(1) <> &H1 Then
+            If command(0) <> COMMAND_CHANGE_PICTURE OrElse command(1) <> &H1 Then
                 Throw New CommandErrorException("受信コマンド無効(結果応答)")
             End If
             '' ACKならEEPROM受け取り開始OK.
@@ -1006,7 +1005,7 @@ Public Class SerialCommLogic
             '' バッファを空にする。
             CleanBuffer()
             '' Command
-            command = New Byte(2) {&H56, &H0, &H0}
+            command = New Byte(2) {COMMAND_GET_VERSION, &H0, &H0}
             ' The sum covers bytes 0..1 only, because byte 2 is where the checksum goes.
             command(2) = CalcChecksum(command, 0, 1)
             '' 送信
@@ -1015,7 +1014,7 @@ Public Class SerialCommLogic
             mPort.ReadTimeout = 500
             command = Receive(3, 1)
             '' 頭の文字が 0x56 なら回答を受け取ったとみなし、内部を検査
-            If command(0) = &H56 Then
+            If command(0) = COMMAND_GET_VERSION Then
                 '' 末尾のチェックサムだけ分けて確認
                 If CalcChecksum(command, 0, command.Length - 2) <> command(command.Length - 1) Then
                     Throw New ChecksumErrorException("チェックサム異常")
@@ -1045,7 +1044,7 @@ Public Class SerialCommLogic
             '' バッファを空にする。
             CleanBuffer()
             '' Command
-            command = New Byte(2) {&H6D, &H0, &H0}
+            command = New Byte(2) {COMMAND_MONITOR_PROTOCOL, &H0, &H0}
             command(2) = CalcChecksum(command, 0, 1)
             '' 送信
             Send(command)
@@ -1055,7 +1054,7 @@ Public Class SerialCommLogic
             ' 0..9, and only the first 4 payload bytes are returned.
             command = Receive(11)
             '' 頭の2文字が 0x6D 0x08 なら回答を受け取ったとみなし、内部を検査
-            If command(0) = &H6D AndAlso command(1) = 8 Then
+            If command(0) = COMMAND_MONITOR_PROTOCOL AndAlso command(1) = 8 Then
                 '' 末尾のチェックサムだけ分けて確認
                 If CalcChecksum(command, 0, 1 + CInt(command(1))) <> command(2 + CInt(command(1))) Then
                     Throw New ChecksumErrorException("チェックサム異常")
