@@ -44,7 +44,7 @@ Public Class MainFormLogic
     Public Sub HandleFormLoadEvent()
         ' version check
         If GetWindowsVersion() < 500 Then
-            MessageBox.Show("" & My.Resources.ID_ERROR_MSG_OS_NOT_SUPPORTED & vbCrLf & My.Resources.ID_ERROR_MSG_EXIT, My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(My.Resources.ID_ERROR_MSG_OS_NOT_SUPPORTED & vbCrLf & My.Resources.ID_ERROR_MSG_EXIT, My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Application.Exit does not end this method, so the Return is needed to skip the rest
             ' of the setup.
             Application.Exit()
@@ -70,7 +70,7 @@ Public Class MainFormLogic
         If mPortFound AndAlso PortChenge() Then
             If mForm.MainPanel IsNot Nothing Then
                 If Not CheckEcononaviVersion() Then
-                    MessageBox.Show("" & My.Resources.ID_WARNING_MSG_HARDWARE_NOT_SUPPORTED & vbCrLf & My.Resources.ID_ERROR_MSG_EXIT, mForm.FormTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(My.Resources.ID_WARNING_MSG_HARDWARE_NOT_SUPPORTED & vbCrLf & My.Resources.ID_ERROR_MSG_EXIT, mForm.FormTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Application.Exit()
                     Return
                 End If
@@ -290,7 +290,7 @@ Public Class MainFormLogic
 
         ' get Briveto Control Signal
         Dim version As String = com.BrivetoGetSoftwareVersion()
-        Dim strVersion As Boolean = False
+        Dim supported As Boolean = False
 
         ' The version text must have exactly four characters after the first comma, and they must
         ' parse to at least 270. "x,0270" passes, while "x,270" fails because it has only three
@@ -307,7 +307,7 @@ Public Class MainFormLogic
                     If Integer.TryParse(version.Substring(i + 1), intVersion) = False Then
                     Else
                         If intVersion >= 270 Then
-                            strVersion = True
+                            supported = True
                         End If
                     End If
                 End If
@@ -319,12 +319,12 @@ Public Class MainFormLogic
 
         ' The connection is marked lost only when the main panel exists. The indicator is then
         ' refreshed to show the disconnect.
-        If strVersion = False AndAlso mForm.MainPanel IsNot Nothing Then
+        If supported = False AndAlso mForm.MainPanel IsNot Nothing Then
             mUsbConnected = False
             SetPortMonitor()
         End If
 
-        Return strVersion
+        Return supported
     End Function
 
 
@@ -442,10 +442,10 @@ Public Class MainFormLogic
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub LeadGetElectricData()
-        Dim strToday As Date = Date.Today
+        Dim today As Date = Date.Today
         ' After a download on the same day, only the connection is checked and nothing is read
         ' from the device.
-        If mLastDownloadDate = strToday Then
+        If mLastDownloadDate = today Then
             ' USB connect monitor
             If PortChenge() = False Then
                 MessageBox.Show(My.Resources.ID_WARNING_MSG_PORT_NOCONNECT, My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -456,7 +456,7 @@ Public Class MainFormLogic
             ' The stale-data warning appears only when there was an earlier download more than 14
             ' days ago; for example, a download on the 5th triggers it on the 20th. Date.MinValue
             ' is excluded so that a first run skips the warning.
-            If mLastDownloadDate <> Date.MinValue AndAlso mLastDownloadDate < strToday.AddDays(-14) Then
+            If mLastDownloadDate <> Date.MinValue AndAlso mLastDownloadDate < today.AddDays(-14) Then
                 message.AppendFormat("{0:yyyy'年'M'月'd'日'}", mLastDownloadDate).AppendLine("からデータが更新されていません。")
                 message.AppendLine("表示機は35日を経過すると古いデータを消去するため、データの抜けが発生します。")
             End If
@@ -608,7 +608,7 @@ Public Class MainFormLogic
     End Sub
 
     Friend Function GetEEPROMData() As Boolean
-        Dim err As Boolean
+        Dim succeeded As Boolean
 
         If mUsbConnected = False Then
             Return False
@@ -620,14 +620,14 @@ Public Class MainFormLogic
             mEEPROMData = com.Veltalor2or3ReadEEPROM()
             Cursor.Current = Cursors.WaitCursor
 
-            ' err is True on success, meaning the data came back non-empty. A Nothing result
-            ' throws here and is caught as False.
-            err = (mEEPROMData.Length <> 0)
+            ' The read succeeded when the data came back non-empty. A Nothing result throws here
+            ' and is caught as False.
+            succeeded = (mEEPROMData.Length <> 0)
         Catch ex As Exception
-            err = False
+            succeeded = False
         End Try
 
-        Return err
+        Return succeeded
     End Function
 
     Friend Function ConvertEcoData() As Boolean

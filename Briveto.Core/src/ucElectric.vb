@@ -47,14 +47,14 @@ Public Class ucElectric
   ''' True without reading MF2.
   ''' </summary>
   Private Function CheckDrawCondition() As Boolean
-    Dim tmon As Integer
+    Dim monthIndex As Integer
     ' メイングラフを描画できるかチェック
-    Dim tyi As Integer
+    Dim yearSlot As Integer
     ' The year index is offset by 4 to index the MF2 year tables (year - 2000); for 2005 (index 1)
     ' this gives 5.
-    tyi = Me.cmbGraphYear.SelectedIndex + 4
+    yearSlot = Me.cmbGraphYear.SelectedIndex + 4
     ' Month "指定なし" at index 0 becomes -1, and January becomes 0.
-    tmon = Me.cmbGraphMonth.SelectedIndex - 1
+    monthIndex = Me.cmbGraphMonth.SelectedIndex - 1
 
     ' 更新モード: 指定なし、なにもしない
     If Me.cmbGraphYear.SelectedIndex = 0 Then
@@ -62,7 +62,7 @@ Public Class ucElectric
     End If
 
     ' 更新モード:選択 年月指定
-    If Me.chkMonthAppoint.Checked AndAlso tmon = -1 Then
+    If Me.chkMonthAppoint.Checked AndAlso monthIndex = -1 Then
       Return True
     End If
 
@@ -71,15 +71,15 @@ Public Class ucElectric
       ' A month counts as empty when its first two day entries are both &HFF.
       With Me.MainFormLogic
         ' 年月指定がある場合
-        If .MF2.YearData1day(tyi).YearData1Day(tmon).Days(0) = &HFF AndAlso .MF2.YearData1day(tyi).YearData1Day(tmon).Days(1) = &HFF Then
+        If .MF2.YearData1day(yearSlot).YearData1Day(monthIndex).Days(0) = &HFF AndAlso .MF2.YearData1day(yearSlot).YearData1Day(monthIndex).Days(1) = &HFF Then
           Return False
         End If
       End With
     Else
       With Me.MainFormLogic
         ' In yearly mode, one month with data is enough to draw the year.
-        For imon As Integer = 0 To 11
-          If Not (.MF2.YearData1year(tyi).YearData1year(imon).Years(0) = &HFF AndAlso .MF2.YearData1year(tyi).YearData1year(imon).Years(1) = &HFF) Then
+        For month As Integer = 0 To 11
+          If Not (.MF2.YearData1year(yearSlot).YearData1year(month).Years(0) = &HFF AndAlso .MF2.YearData1year(yearSlot).YearData1year(month).Years(1) = &HFF) Then
             Return True
           End If
         Next
@@ -250,8 +250,8 @@ Public Class ucElectric
         Dim sb As New StringBuilder
         sb.AppendLine("表示機を接続してデータの読み出しを実施してください。")
         sb.Append("表示機からデータを読み出しますか？")
-        Dim rslt As DialogResult = MessageBox.Show(sb.ToString, Me.MainForm.FormTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
-        If rslt <> DialogResult.Yes Then
+        Dim result As DialogResult = MessageBox.Show(sb.ToString, Me.MainForm.FormTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+        If result <> DialogResult.Yes Then
           Exit Sub
         End If
         Call Me.MainFormLogic.GetElectricData()
@@ -319,34 +319,34 @@ Public Class ucElectric
   End Sub
 
   Public Sub PrintGraph()
-    Dim tgk As Integer = Me.cmbGraphKind.SelectedIndex
+    Dim graphKind As Integer = Me.cmbGraphKind.SelectedIndex
     ' The index converts to text, so index 1 becomes "2005".
-    Dim tY As String = Me.cmbGraphYear.SelectedIndex + 2004
-    Dim tM As String = Me.cmbGraphMonth.SelectedIndex
+    Dim yearText As String = Me.cmbGraphYear.SelectedIndex + 2004
+    Dim monthText As String = Me.cmbGraphMonth.SelectedIndex
 
     With Me.pdGraph
       ' プリント文書の所定の属性設定
       If Me.chkMonthAppoint.Checked Then
-        Select Case tgk
+        Select Case graphKind
           Case 0
-            .DocumentName = My.Resources.ID_GRAPH_TITLE1 & tY & "年" & tM & "月"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE1 & yearText & "年" & monthText & "月"
           Case 1
-            .DocumentName = My.Resources.ID_GRAPH_TITLE2 & tY & "年" & tM & "月"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE2 & yearText & "年" & monthText & "月"
           Case 2
-            .DocumentName = My.Resources.ID_GRAPH_TITLE3 & tY & "年" & tM & "月"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE3 & yearText & "年" & monthText & "月"
           Case 3
-            .DocumentName = My.Resources.ID_GRAPH_TITLE4 & tY & "年" & tM & "月"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE4 & yearText & "年" & monthText & "月"
         End Select
       Else
-        Select Case tgk
+        Select Case graphKind
           Case 0
-            .DocumentName = My.Resources.ID_GRAPH_TITLE1 & tY & "年"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE1 & yearText & "年"
           Case 1
-            .DocumentName = My.Resources.ID_GRAPH_TITLE2 & tY & "年"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE2 & yearText & "年"
           Case 2
-            .DocumentName = My.Resources.ID_GRAPH_TITLE3 & tY & "年"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE3 & yearText & "年"
           Case 3
-            .DocumentName = My.Resources.ID_GRAPH_TITLE4 & tY & "年"
+            .DocumentName = My.Resources.ID_GRAPH_TITLE4 & yearText & "年"
         End Select
       End If
       .DefaultPageSettings.Landscape = True
@@ -457,10 +457,10 @@ Public Class ucElectric
   Private Sub pdGraph_PrintPage(ByVal sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles pdGraph.PrintPage
     'BMPの描画(もうここしかない感じ)
     With e.Graphics
-      Dim tfont As System.Drawing.Font
-      Dim tgk As Integer = Me.cmbGraphKind.SelectedIndex
-      Dim tY As String = Me.cmbGraphYear.SelectedIndex + 2004
-      Dim tM As String = Me.cmbGraphMonth.SelectedIndex
+      Dim titleFont As System.Drawing.Font
+      Dim graphKind As Integer = Me.cmbGraphKind.SelectedIndex
+      Dim yearText As String = Me.cmbGraphYear.SelectedIndex + 2004
+      Dim monthText As String = Me.cmbGraphMonth.SelectedIndex
 
       .InterpolationMode = InterpolationMode.High
 
@@ -475,32 +475,32 @@ Public Class ucElectric
       .DrawImage(imgPrint, 0, 0, CInt(imgPrint.Width * c), CInt(imgPrint.Height * c))
 
       ' ヘッダ(タイトルの出力)
-      tfont = New System.Drawing.Font("MS UI Gothic", 10)
+      titleFont = New System.Drawing.Font("MS UI Gothic", 10)
       ' The header positions are fixed page coordinates and are not scaled by c.
-      Select Case tgk
+      Select Case graphKind
         Case 0
-          .DrawString(My.Resources.ID_GRAPH_TITLE1, tfont, Brushes.Black, 360, 0)
+          .DrawString(My.Resources.ID_GRAPH_TITLE1, titleFont, Brushes.Black, 360, 0)
         Case 1
-          .DrawString(My.Resources.ID_GRAPH_TITLE2, tfont, Brushes.Black, 360, 0)
+          .DrawString(My.Resources.ID_GRAPH_TITLE2, titleFont, Brushes.Black, 360, 0)
         Case 2
-          .DrawString(My.Resources.ID_GRAPH_TITLE3, tfont, Brushes.Black, 360, 0)
+          .DrawString(My.Resources.ID_GRAPH_TITLE3, titleFont, Brushes.Black, 360, 0)
         Case 3
-          .DrawString(My.Resources.ID_GRAPH_TITLE4, tfont, Brushes.Black, 360, 0)
+          .DrawString(My.Resources.ID_GRAPH_TITLE4, titleFont, Brushes.Black, 360, 0)
       End Select
 
       If Me.chkMonthAppoint.Checked Then
         ' 年(固定文字は変わらんとは思う)
-        .DrawString(tY, tfont, Brushes.Black, 490, 0)
-        .DrawString("年", tfont, Brushes.Black, 520, 0)
+        .DrawString(yearText, titleFont, Brushes.Black, 490, 0)
+        .DrawString("年", titleFont, Brushes.Black, 520, 0)
         ' 月(固定文字は変わらんとは思う)
-        .DrawString(tM, tfont, Brushes.Black, 540, 0)
-        .DrawString("月", tfont, Brushes.Black, 550, 0)
+        .DrawString(monthText, titleFont, Brushes.Black, 540, 0)
+        .DrawString("月", titleFont, Brushes.Black, 550, 0)
       Else
         ' 年(固定文字は変わらんとは思う)
-        .DrawString(tY, tfont, Brushes.Black, 500, 0)
-        .DrawString("年", tfont, Brushes.Black, 530, 0)
+        .DrawString(yearText, titleFont, Brushes.Black, 500, 0)
+        .DrawString("年", titleFont, Brushes.Black, 530, 0)
       End If
-      tfont.Dispose()
+      titleFont.Dispose()
 
     End With
   End Sub
