@@ -69,7 +69,7 @@ Public Module basUtil
         End Get
     End Property
 
-    Private mMargin As Integer? = CType(Nothing, Integer?)
+    Private mMargin As Integer?
 
     Private Sub EnlargeButton(ByVal btnTarget As Button)
 
@@ -265,8 +265,7 @@ Public Module basUtil
     Public Function IsAttributesSet(path As String, fileAttributes As FileAttributes) As Boolean
         '// Returns Value indicating if specified attribute sets to path file or folder
 
-        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx for the link below
-        '// https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
+        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
         '// for more information
 
         Dim fileInfo As New IO.FileInfo(path)
@@ -284,8 +283,7 @@ Public Module basUtil
     Public Sub AddAttributes(path As String, fileAttributes As FileAttributes)
         '// Adds specified attributes to path file or folder
 
-        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx for the link below
-        '// https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
+        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
         '// for more information
 
         Dim fileInfo As New IO.FileInfo(path)
@@ -299,8 +297,7 @@ Public Module basUtil
     Public Sub RemoveAttributes(path As String, fileAttributes As FileAttributes)
         '// Removes specified attributes to path file or folder
 
-        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx for the link below
-        '// https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
+        '// See https://technet.microsoft.com/ja-jp/en-us/cc738300(v=ws.10).aspx
         '// for more information
 
         Dim fileInfo As New IO.FileInfo(path)
