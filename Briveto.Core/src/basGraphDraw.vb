@@ -1,12 +1,12 @@
-Imports briveto.Core.basGraphDraw.GraphDrawTarget
-Imports briveto.Core.basGraphDraw.GraphData
-Imports briveto.Core.basGraphDraw.GraphDataLine
+Imports Briveto.Core.basGraphDraw.GraphDrawTarget
+Imports Briveto.Core.basGraphDraw.GraphData
+Imports Briveto.Core.basGraphDraw.GraphDataLine
 Imports System.Drawing
 Imports System.Drawing.Rectangle
 Imports System.Drawing.Imaging
 Imports System.Drawing.Drawing2D
-Imports briveto.Core.basMainTable.NewMiddleFile2_tbl
-Imports briveto.Core.basUtil
+Imports Briveto.Core.basMainTable.NewMiddleFile2_tbl
+Imports Briveto.Core.basUtil
 
 
 
@@ -628,7 +628,7 @@ Module basGraphDraw
 		Dim maxUpward As Integer
 		Dim maxDownward As Integer
 		Dim maxValue As Integer
-		Dim inmWidth As Integer
+		Dim roundingStep As Integer
 		Dim temp As Integer
 		maxUpward = GetMax(gd.Items, Function(it) it.UpwardValue)
 		maxDownward = GetMax(gd.Items, Function(it) it.DownwardValue)
@@ -652,7 +652,7 @@ Module basGraphDraw
 		' Then add one more step when less than a tenth remains as headroom: 95 → 100 → 110, 450 →
 		' 500, 480 → 500 → 600.
 		If (maxValue <= 100) Then
-			inmWidth = 10
+			roundingStep = 10
 			If (maxValue = 0) Then
 				temp = 10
 			ElseIf ((maxValue Mod 10) <> 0) Then
@@ -661,7 +661,7 @@ Module basGraphDraw
 				temp = maxValue
 			End If
 		Else
-			inmWidth = 100
+			roundingStep = 100
 			If ((maxValue Mod 100) <> 0) Then
 				temp = ((maxValue \ 100) + 1) * 100
 			Else
@@ -670,7 +670,7 @@ Module basGraphDraw
 		End If
 
 		If (temp - maxValue) < (temp \ 10) Then
-			temp = temp + inmWidth
+			temp = temp + roundingStep
 		End If
 		' The axis has ten grid rows, so Scale is the value of one row. temp is always a multiple
 		' of 10 and at least 10, so Scale is never zero and temp equals 10 × Scale.
@@ -1044,105 +1044,105 @@ Module basGraphDraw
 		ByRef gd As GraphData, _
 		ByRef gp As GraphParameters _
 	) As Boolean
-		Dim l1frame As Pen = Nothing
-		Dim l1line As Pen = Nothing
+		Dim framePen As Pen = Nothing
+		Dim upwardPen As Pen = Nothing
 
-		Dim l2fill As Brush = Nothing
-		Dim l2frame As Pen = Nothing
-		Dim l3fill As Brush = Nothing
-		Dim l3frame As Pen = Nothing
-		Dim l4brush As Brush = Nothing
-		Dim l4font As Font = Nothing
+		Dim upwardFill As Brush = Nothing
+		Dim downwardPen As Pen = Nothing
+		Dim downwardFill As Brush = Nothing
+		Dim goalPen As Pen = Nothing
+		Dim textBrush As Brush = Nothing
+		Dim textFont As Font = Nothing
 		Dim legendFormat As New StringFormat()
 		Try
 			' 枠
 
 			' No.1項目（発電）
-			l1frame = New Pen(gp.AxesColor, 1)
-			l1line = New Pen(gp.UpwardPenColor, 1)
+			framePen = New Pen(gp.AxesColor, 1)
+			upwardPen = New Pen(gp.UpwardPenColor, 1)
 			' ２００７年３月２５日
 			' DownwardPenColorをUpwardBarColorに修正
-			l2fill = New SolidBrush(gp.UpwardBarColor)
+			upwardFill = New SolidBrush(gp.UpwardBarColor)
 
 			' No.2項目（消費量）
-			l2frame = New Pen(gp.DownwardPenColor, 1)
-			l3fill = New SolidBrush(gp.DownwardBarColor)
+			downwardPen = New Pen(gp.DownwardPenColor, 1)
+			downwardFill = New SolidBrush(gp.DownwardBarColor)
 			' No.3項目（目標）
 			If gd.Kind = 0 OrElse gd.Kind = 1 Then
-				l3frame = New Pen(gp.GoalLineColor, gp.GoalLineWidth)
+				goalPen = New Pen(gp.GoalLineColor, gp.GoalLineWidth)
 			End If
 			' 文字
-			l4brush = New SolidBrush(gp.FontColor)
-			l4font = New Font(gp.FontFamilyName, gp.FontSize, GraphicsUnit.Point)
+			textBrush = New SolidBrush(gp.FontColor)
+			textFont = New Font(gp.FontFamilyName, gp.FontSize, GraphicsUnit.Point)
 			legendFormat.Alignment = StringAlignment.Near
 			legendFormat.LineAlignment = StringAlignment.Center
 			' Long item names are cut with an ellipsis instead of wrapping.
 			legendFormat.Trimming = StringTrimming.EllipsisCharacter
 
 			' サイズが固定なため、図の外枠、可変が望ましい…
-			g.DrawRectangle(l1frame, _
+			g.DrawRectangle(framePen, _
 			  g.VisibleClipBounds.Left, _
 			  g.VisibleClipBounds.Top, _
 			  g.VisibleClipBounds.Width - 1, _
 			  g.VisibleClipBounds.Height - 1)
 
 			' 測定した高さに１．１倍する（上下余白）
-			Dim l4height As Single = _
-			  l4font.FontFamily.GetLineSpacing(FontStyle.Regular) * _
-			  l4font.SizeInPoints * g.DpiY / (l4font.FontFamily.GetEmHeight(FontStyle.Regular) * 72) * _
+			Dim lineHeight As Single = _
+			  textFont.FontFamily.GetLineSpacing(FontStyle.Regular) * _
+			  textFont.SizeInPoints * g.DpiY / (textFont.FontFamily.GetEmHeight(FontStyle.Regular) * 72) * _
 			  1.1F
 
 			' サンプル図形と説明の位置
-			Dim l1left As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.05F
-			Dim l1right As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.15F
-			Dim l4left As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.18F
-			Dim l4right As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.95F
+			Dim sampleLeft As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.05F
+			Dim sampleRight As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.15F
+			Dim textLeft As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.18F
+			Dim textRight As Single = g.VisibleClipBounds.Left + g.VisibleClipBounds.Width * 0.95F
 
 			' 行間（上下白）を１割として設定
-			Dim w As Single = l4height * 1.1F
+			Dim rowPitch As Single = lineHeight * 1.1F
 			' １行の高さ、＝行間＋ボックス＋行間
-			Dim h2 As Single = l4height * 1.5F
+			Dim twoRowPitch As Single = lineHeight * 1.5F
 
 			If gd.Kind = 0 OrElse gd.Kind = 1 Then
-				' Three rows spaced w = 1.1 lines apart occupy 2 × 1.1 + 1 = 3.2 lines, so this
+				' Three rows spaced rowPitch = 1.1 lines apart occupy 2 × 1.1 + 1 = 3.2 lines, so this
 				' top centres them vertically.
-				Dim top As Single = g.VisibleClipBounds.Top + (g.VisibleClipBounds.Height - (l4height * 3.2F)) / 2
+				Dim top As Single = g.VisibleClipBounds.Top + (g.VisibleClipBounds.Height - (lineHeight * 3.2F)) / 2
 
 
-				g.FillRectangle(l2fill, l1left, top, l1right - l1left, l4height)
-				g.DrawRectangle(l1line, l1left, top, l1right - l1left, l4height)
+				g.FillRectangle(upwardFill, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
+				g.DrawRectangle(upwardPen, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
 
-				g.DrawString(gd.UpwardItem, l4font, l4brush, New RectangleF(l4left, top, l4right - l4left, l4height), legendFormat)
+				g.DrawString(gd.UpwardItem, textFont, textBrush, New RectangleF(textLeft, top, textRight - textLeft, lineHeight), legendFormat)
 
-				top += w
+				top += rowPitch
 
 
 				' The goal sample is a line through the middle of its row, matching the goal line
 				' drawn over the bars.
-				g.DrawLine(l3frame, l1left, top + l4height / 2, l1right, top + l4height / 2)
+				g.DrawLine(goalPen, sampleLeft, top + lineHeight / 2, sampleRight, top + lineHeight / 2)
 
-				g.DrawString(gd.GoalItem, l4font, l4brush, New RectangleF(l4left, top, l4right - l4left, l4height), legendFormat)
+				g.DrawString(gd.GoalItem, textFont, textBrush, New RectangleF(textLeft, top, textRight - textLeft, lineHeight), legendFormat)
 
-				top += w
+				top += rowPitch
 
-				g.FillRectangle(l3fill, l1left, top, l1right - l1left, l4height)
-				g.DrawRectangle(l2frame, l1left, top, l1right - l1left, l4height)
+				g.FillRectangle(downwardFill, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
+				g.DrawRectangle(downwardPen, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
 
-				g.DrawString(gd.DownwardItem, l4font, l4brush, New RectangleF(l4left, top, l4right - l4left, l4height), legendFormat)
+				g.DrawString(gd.DownwardItem, textFont, textBrush, New RectangleF(textLeft, top, textRight - textLeft, lineHeight), legendFormat)
 			Else
-				Dim top As Single = g.VisibleClipBounds.Top + (g.VisibleClipBounds.Height - (l4height * 3.2F)) / 2
+				Dim top As Single = g.VisibleClipBounds.Top + (g.VisibleClipBounds.Height - (lineHeight * 3.2F)) / 2
 
-				g.FillRectangle(l2fill, l1left, top, l1right - l1left, l4height)
-				g.DrawRectangle(l1line, l1left, top, l1right - l1left, l4height)
+				g.FillRectangle(upwardFill, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
+				g.DrawRectangle(upwardPen, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
 
-				g.DrawString(gd.UpwardItem, l4font, l4brush, New RectangleF(l4left, top, l4right - l4left, l4height), legendFormat)
+				g.DrawString(gd.UpwardItem, textFont, textBrush, New RectangleF(textLeft, top, textRight - textLeft, lineHeight), legendFormat)
 
-				top += h2
+				top += twoRowPitch
 
-				g.FillRectangle(l3fill, l1left, top, l1right - l1left, l4height)
-				g.DrawRectangle(l2frame, l1left, top, l1right - l1left, l4height)
+				g.FillRectangle(downwardFill, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
+				g.DrawRectangle(downwardPen, sampleLeft, top, sampleRight - sampleLeft, lineHeight)
 
-				g.DrawString(gd.DownwardItem, l4font, l4brush, New RectangleF(l4left, top, l4right - l4left, l4height), legendFormat)
+				g.DrawString(gd.DownwardItem, textFont, textBrush, New RectangleF(textLeft, top, textRight - textLeft, lineHeight), legendFormat)
 
 			End If
 
@@ -1150,14 +1150,14 @@ Module basGraphDraw
 		Catch ex As Exception
 			Return False
 		Finally
-			If l1frame IsNot Nothing Then l1frame.Dispose()
-			If l1line IsNot Nothing Then l1line.Dispose()
-			If l2fill IsNot Nothing Then l2fill.Dispose()
-			If l2frame IsNot Nothing Then l2frame.Dispose()
-			If l3fill IsNot Nothing Then l3fill.Dispose()
-			If l3frame IsNot Nothing Then l3frame.Dispose()
-			If l4brush IsNot Nothing Then l4brush.Dispose()
-			If l4font IsNot Nothing Then l4font.Dispose()
+			If framePen IsNot Nothing Then framePen.Dispose()
+			If upwardPen IsNot Nothing Then upwardPen.Dispose()
+			If upwardFill IsNot Nothing Then upwardFill.Dispose()
+			If downwardPen IsNot Nothing Then downwardPen.Dispose()
+			If downwardFill IsNot Nothing Then downwardFill.Dispose()
+			If goalPen IsNot Nothing Then goalPen.Dispose()
+			If textBrush IsNot Nothing Then textBrush.Dispose()
+			If textFont IsNot Nothing Then textFont.Dispose()
 		End Try
 	End Function
 #End Region
