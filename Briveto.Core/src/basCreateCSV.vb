@@ -79,8 +79,8 @@ Public Module basCreateCSV
     ''' Holds one month row of the yearly table, dated on day 1 of its month, and compares only by
     ''' Date.
     ''' </summary>
-    Private Class Delta1
-        Implements IComparable(Of Delta1)
+    Private Class MonthDelta
+        Implements IComparable(Of MonthDelta)
         Implements IComparable
 
         Public [Date] As Date
@@ -117,30 +117,30 @@ Public Module basCreateCSV
         ''' <summary>
         ''' Copies every field, so the copy can be summed into without changing the source.
         ''' </summary>
-        Public Sub New(ByVal baseObject1 As Delta1)
-            Me.Date = baseObject1.Date
-            Me.Generated = baseObject1.Generated
-            Me.Sold = baseObject1.Sold
-            Me.Buyed = baseObject1.Buyed
-            Me.OutsideGenerated = baseObject1.OutsideGenerated
-            Me.PeakHatuden = baseObject1.PeakHatuden
-            Me.PeakHatudenTime = baseObject1.PeakHatudenTime
-            Me.SyoeneMokuhyou = baseObject1.SyoeneMokuhyou
-            Me.PeakSyouhi = baseObject1.PeakSyouhi
-            Me.PeakSyouhiDate = baseObject1.PeakSyouhiDate
+        Public Sub New(ByVal baseObject As MonthDelta)
+            Me.Date = baseObject.Date
+            Me.Generated = baseObject.Generated
+            Me.Sold = baseObject.Sold
+            Me.Buyed = baseObject.Buyed
+            Me.OutsideGenerated = baseObject.OutsideGenerated
+            Me.PeakHatuden = baseObject.PeakHatuden
+            Me.PeakHatudenTime = baseObject.PeakHatudenTime
+            Me.SyoeneMokuhyou = baseObject.SyoeneMokuhyou
+            Me.PeakSyouhi = baseObject.PeakSyouhi
+            Me.PeakSyouhiDate = baseObject.PeakSyouhiDate
         End Sub
 
         ''' <summary>
-        ''' Only Delta1 can be compared; any other object raises ArgumentException.
+        ''' Only MonthDelta can be compared; any other object raises ArgumentException.
         ''' </summary>
         Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
-            If (TypeOf obj Is Delta1) Then
-                Return CompareTo(CType(obj, Delta1))
+            If (TypeOf obj Is MonthDelta) Then
+                Return CompareTo(CType(obj, MonthDelta))
             End If
             Throw New ArgumentException()
         End Function
-        Public Function CompareTo(ByVal other As Delta1) As Integer Implements System.IComparable(Of Delta1).CompareTo
-            ' Nothing sorts before every Delta1.
+        Public Function CompareTo(ByVal other As MonthDelta) As Integer Implements System.IComparable(Of MonthDelta).CompareTo
+            ' Nothing sorts before every MonthDelta.
             If other Is Nothing Then
                 Return 1
             End If
@@ -546,11 +546,11 @@ Public Module basCreateCSV
                     Dim lastHalfHour As Date = startDate.AddMinutes(30)
                     ' shiftCount is how many half-hour columns come before lastHalfHour on its
                     ' day. For example, if lastDate is 13:30, then startDate is 13:30 thirty-five
-                    ' days earlier, lastHalfHour is 14:00, shiftCount is 28 and shifLength is 20.
+                    ' days earlier, lastHalfHour is 14:00, shiftCount is 28 and padLength is 20.
                     ' Minutes that are not a multiple of 30 round down through integer division.
                     Dim shiftCount As Integer = 2 * lastHalfHour.Hour + lastHalfHour.Minute \ 30
                     ' At 23:30 the last row is a whole day, so it gets no padding.
-                    Dim shifLength As Integer = (48 - shiftCount) Mod 48
+                    Dim padLength As Integer = (48 - shiftCount) Mod 48
                     Dim addDay As Date = lastHalfHour.Date
                     ' DayData_35Day holds 35 * 48 = 1680 half-hour slots. The loop reads from the
                     ' highest index down to 0 while the dates go up, so index 1679 is written
@@ -577,11 +577,11 @@ Public Module basCreateCSV
                             object_CSV.WriteComma()
                             object_CSV.Write(New Decimal(mf1.DayData_35Day(indexWork).GenerateEle_HalfHour) / New Decimal(100))
                         Next
-                        ' Only the row for lastDate is padded on the right with shifLength commas,
+                        ' Only the row for lastDate is padded on the right with padLength commas,
                         ' so every row keeps 48 value columns after the label. With shiftCount 28
                         ' that is 28 values plus 20 empty columns.
                         If addDay.Date = lastDate.Date Then
-                            For i As Integer = 1 To shifLength
+                            For i As Integer = 1 To padLength
                                 object_CSV.WriteComma()
                             Next
                         End If
@@ -601,7 +601,7 @@ Public Module basCreateCSV
                             object_CSV.Write(New Decimal(mf1.DayData_35Day(indexWork).SellEle_HalfHour) / New Decimal(100))
                         Next
                         If addDay.Date = lastDate.Date Then
-                            For i As Integer = 1 To shifLength
+                            For i As Integer = 1 To padLength
                                 object_CSV.WriteComma()
                             Next
                         End If
@@ -620,7 +620,7 @@ Public Module basCreateCSV
                             object_CSV.Write(New Decimal(mf1.DayData_35Day(indexWork).BuyEle_HalfHour) / New Decimal(100))
                         Next
                         If addDay.Date = lastDate.Date Then
-                            For i As Integer = 1 To shifLength
+                            For i As Integer = 1 To padLength
                                 object_CSV.WriteComma()
                             Next
                         End If
@@ -640,7 +640,7 @@ Public Module basCreateCSV
                             object_CSV.Write(New Decimal(mf1.DayData_35Day(index).OutSide_Generate_Day) / New Decimal(100))
                         Next
                         If addDay.Date = lastDate.Date Then
-                            For i As Integer = 1 To shifLength
+                            For i As Integer = 1 To padLength
                                 object_CSV.WriteComma()
                             Next
                         End If
@@ -663,7 +663,7 @@ Public Module basCreateCSV
                             object_CSV.Write(New Decimal(CType(mf1.DayData_35Day(index).GenerateEle_HalfHour + mf1.DayData_35Day(index).BuyEle_HalfHour - mf1.DayData_35Day(index).SellEle_HalfHour + mf1.DayData_35Day(index).OutSide_Generate_Day, Short)) / New Decimal(100))
                         Next
                         If addDay.Date = lastDate.Date Then
-                            For i As Integer = 1 To shifLength
+                            For i As Integer = 1 To padLength
                                 object_CSV.WriteComma()
                             Next
                         End If
@@ -684,7 +684,7 @@ Public Module basCreateCSV
                             For rowIndex As Integer = 0 To 6
                                 ' Row 0 tests bit 0x80 and row 6 tests bit 0x02. The loop bound
                                 ' must match the seven entries of rowNames.
-                                Dim shiftFrag As Byte = CByte(1 << (7 - rowIndex))
+                                Dim rowFlag As Byte = CByte(1 << (7 - rowIndex))
 
                                 object_CSV.WriteComma()
                                 object_CSV.Write(rowNames(rowIndex))
@@ -695,14 +695,14 @@ Public Module basCreateCSV
                                 End If
                                 For indexWork = shiftStartIndex To shiftEndIndex Step -1
                                     object_CSV.WriteComma()
-                                    If (mf1.DayData_35Day(indexWork).Operetion And shiftFrag) = shiftFrag Then
+                                    If (mf1.DayData_35Day(indexWork).Operetion And rowFlag) = rowFlag Then
                                         object_CSV.Write(My.Resources.ID_CSV_POSSIBLE)
                                     Else
                                         object_CSV.Write(My.Resources.ID_CSV_NONE)
                                     End If
                                 Next
                                 If addDay.Date = lastDate.Date Then
-                                    For i As Integer = 1 To shifLength
+                                    For i As Integer = 1 To padLength
                                         object_CSV.WriteComma()
                                     Next
                                 End If
@@ -726,7 +726,7 @@ Public Module basCreateCSV
                                 object_CSV.Write(mf1.DayData_35Day(index).ReceiveCount)
                             Next
                             If addDay.Date = lastDate.Date Then
-                                For i As Integer = 1 To shifLength
+                                For i As Integer = 1 To padLength
                                     object_CSV.WriteComma()
                                 Next
                             End If
@@ -852,17 +852,17 @@ Public Module basCreateCSV
                 ' summed; the peak values and Syoene of the first record for that date are kept.
                 Dim deltaListLatest As New List(Of Delta)
                 For Each day As Delta In deltaList
-                    Dim filedValue As Delta = Nothing
+                    Dim existing As Delta = Nothing
                     For Each val As Delta In deltaListLatest
-                        If val.Date = day.Date Then filedValue = val
+                        If val.Date = day.Date Then existing = val
                     Next
 
-                    If filedValue Is Nothing Then
+                    If existing Is Nothing Then
                         ' A copy is added so that summing into it never changes the entry in
                         ' deltaList.
                         deltaListLatest.Add(New Delta(day))
                     Else
-                        With filedValue
+                        With existing
                             .Generated += day.Generated
                             .Sold += day.Sold
                             .Buyed += day.Buyed
@@ -949,12 +949,12 @@ Public Module basCreateCSV
 
                 ' The yearly table is built from the stored month records plus an optional row for
                 ' the current month.
-                Dim deltaList As New List(Of Delta1)
+                Dim deltaList As New List(Of MonthDelta)
                 For Each val As AddtionAmountMonth_tbl In mf1.AddtionAmount_5Year
                     If val.Year <> 0 AndAlso val.Month <> 0 Then
                         ' Day is fixed to 1 so that records of the same month compare equal.
                         ' Records with a Year or Month of 0 are skipped.
-                        deltaList.Add(New Delta1(New Date(val.Year + 1995, val.Month, 1),
+                        deltaList.Add(New MonthDelta(New Date(val.Year + 1995, val.Month, 1),
                                                  val.AddtionGenerate,
                                                  val.AddtionSellEle,
                                                  val.AddtionBuyEle,
@@ -997,22 +997,22 @@ Public Module basCreateCSV
 
                     ' The current month is keyed on day 1 of today's month, so it merges with a
                     ' stored record for the same month instead of adding a second row.
-                    deltaList.Add(New Delta1(New Date(Date.Today.Year, Date.Today.Month, 1), generated, sold, buyed, outSideGenerate, peakHatuden_Month, peakHatudenMonth, syoeneMokuhyou, peakSyouhi_Month, peakSyouhiDate))
+                    deltaList.Add(New MonthDelta(New Date(Date.Today.Year, Date.Today.Month, 1), generated, sold, buyed, outSideGenerate, peakHatuden_Month, peakHatudenMonth, syoeneMokuhyou, peakSyouhi_Month, peakSyouhiDate))
                 End If
 
                 ' Months with the same date are merged as in the monthly table. Only the four
                 ' totals are summed, and the first record keeps its peaks and SyoeneMokuhyou.
-                Dim deltaListLatest As New List(Of Delta1)
-                For Each day As Delta1 In deltaList
-                    Dim filedValue As Delta1 = Nothing
-                    For Each val As Delta1 In deltaListLatest
-                        If val.Date = day.Date Then filedValue = val
+                Dim deltaListLatest As New List(Of MonthDelta)
+                For Each day As MonthDelta In deltaList
+                    Dim existing As MonthDelta = Nothing
+                    For Each val As MonthDelta In deltaListLatest
+                        If val.Date = day.Date Then existing = val
                     Next
 
-                    If filedValue Is Nothing Then
-                        deltaListLatest.Add(New Delta1(day))
+                    If existing Is Nothing Then
+                        deltaListLatest.Add(New MonthDelta(day))
                     Else
-                        With filedValue
+                        With existing
                             .Generated += day.Generated
                             .Sold += day.Sold
                             .Buyed += day.Buyed
@@ -1022,7 +1022,7 @@ Public Module basCreateCSV
                 Next
                 deltaListLatest.Sort()
 
-                For Each day As Delta1 In deltaListLatest
+                For Each day As MonthDelta In deltaListLatest
                     ' The quoted characters are literals in the format, so March 2020 is written
                     ' as 2020年03月.
                     object_CSV.Write(day.Date.ToString("yyyy'年'MM'月'"))
