@@ -1,9 +1,3 @@
-Imports System.Runtime.InteropServices
-Imports System.Runtime.InteropServices.Marshal
-Imports FileIo = Microsoft.VisualBasic.FileIO
-Imports FileSystem = Microsoft.VisualBasic.FileIO.FileSystem
-Imports Briveto
-
 Public Class ucMaintenance
 
     ''' <summary>
