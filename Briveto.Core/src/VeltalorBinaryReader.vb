@@ -1,5 +1,3 @@
-Imports Briveto.Core.basMainTable
-
 ''' <summary>
 ''' Fills the device's fixed binary layouts one field at a time. The overload is chosen by the
 ''' target's type, so the order of statements in each overload is the byte layout. Moving,

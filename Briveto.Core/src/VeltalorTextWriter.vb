@@ -1,5 +1,3 @@
-Imports Briveto.Core.basMainTable
-
 ''' <summary>
 ''' Writes an export file as comma-separated lines, usually "title,value", in Shift-JIS so Japanese
 ''' titles and the 年/月/日 date text can be written.

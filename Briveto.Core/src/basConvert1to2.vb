@@ -1,5 +1,3 @@
-Imports Microsoft.VisualBasic
-
 Partial Friend Module basConvert1to2
 
     Private Const ERR_CRITICAL As Short = -2    'エラー（重要）ハンドル

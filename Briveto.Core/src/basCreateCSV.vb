@@ -1,5 +1,3 @@
-Imports Briveto.Core.basMainTable
-
 Public Module basCreateCSV
     ''' <summary>
     ''' Holds one row of the daily-totals table. Instances compare only by Date, so Sort orders rows

@@ -1,12 +1,5 @@
-Imports Briveto.Core.basGraphDraw.GraphDrawTarget
-Imports Briveto.Core.basGraphDraw.GraphData
-Imports Briveto.Core.basGraphDraw.GraphDataLine
-Imports System.Drawing
-Imports System.Drawing.Rectangle
 Imports System.Drawing.Imaging
 Imports System.Drawing.Drawing2D
-Imports Briveto.Core.basMainTable.NewMiddleFile2_tbl
-Imports Briveto.Core.basUtil
 
 
 

@@ -1,7 +1,6 @@
 Option Explicit On
 Option Strict On
 
-Imports System.Windows.Forms
 Imports System.IO
 
 Public Module basUtil
