@@ -242,9 +242,9 @@ Public Class ucMaintenance
             Exit Sub
         End If
 
-        Dim eepData As Byte()
+        Dim firmware As Byte()
         Try
-            eepData = My.Computer.FileSystem.ReadAllBytes(Me.txtReferenceWork.Text)
+            firmware = My.Computer.FileSystem.ReadAllBytes(Me.txtReferenceWork.Text)
         Catch ex As Exception
             MessageBox.Show("ファイル形式が異なります。ファイル形式を確認してください。", _
                             My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -252,14 +252,14 @@ Public Class ucMaintenance
         End Try
         ' At least 4 bytes are required so the header comparison below can read bytes 0 to 3
         ' without going out of range.
-        If eepData.Length < 4 OrElse eepData(FIRMWARE_CHECK_INDEX) < FIRMWARE_CHECK_VALUE Then
+        If firmware.Length < 4 OrElse firmware(FIRMWARE_CHECK_INDEX) < FIRMWARE_CHECK_VALUE Then
             MessageBox.Show("ファイル形式が異なります。ファイル形式を確認してください。", _
             My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         ' The first four bytes must be 6, 160, 9 and 0, in that order. Anything else is rejected
         ' before the port is used.
-        If eepData(0) <> 6 Or eepData(1) <> 160 Or eepData(2) <> 9 Or eepData(3) <> 0 Then
+        If firmware(0) <> 6 Or firmware(1) <> 160 Or firmware(2) <> 9 Or firmware(3) <> 0 Then
             MessageBox.Show("ファイル形式が異なります。ファイル形式を確認してください。",
                 My.Resources.ID_ERROR_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -282,7 +282,7 @@ Public Class ucMaintenance
 
         'ファームウェアの書き込み処理を実行
         Dim commLogic As SerialCommLogic = New SerialCommLogic(Me.MainForm.ComPort)
-        If commLogic.BrivetoUpdateFirmware(eepData) = False Then
+        If commLogic.BrivetoUpdateFirmware(firmware) = False Then
             Exit Sub
         End If
     End Sub
