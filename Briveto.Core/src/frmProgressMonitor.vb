@@ -296,11 +296,8 @@ Friend Class frmProgressMonitor
                                 Handles bgWorker.DoWork
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
 
-        ' These locals hide the fields of the same name, so the fields are never written from the
-        ' worker thread.
-        Dim mArgument As Object = e.Argument
-        Dim mReturnValue = Me.dBgTask(mArgument, worker, e)
-        e.Result = mReturnValue
+        ' The result goes through e.Result, so the fields are never written from the worker thread.
+        e.Result = Me.dBgTask(e.Argument, worker, e)
 
         ' A cancel request marks the run Cancelled even if the task finished all of its work, and
         ' its result is then discarded.
