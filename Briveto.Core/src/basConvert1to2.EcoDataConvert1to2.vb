@@ -38,7 +38,7 @@ Partial Module basConvert1to2
         Dim intSunday As Integer
         Dim dtDateMilk As Date
 
-        Dim dt3623(35) As Date
+        Dim dtAnalysisDate(35) As Date
 
 
         '<<<Existing data area>>>
@@ -348,7 +348,7 @@ Partial Module basConvert1to2
 
         'fill Date array for comparison
         For intLoop1 = 0 To 35
-            dt3623(intLoop1) = Date.FromOADate(0)
+            dtAnalysisDate(intLoop1) = Date.FromOADate(0)
         Next intLoop1
         strHex = Hex(bytInput(19))
         If Len(strHex) <> 2 Then strHex = "0" & strHex
@@ -357,7 +357,7 @@ Partial Module basConvert1to2
         For intLoop1 = 0 To intWholeLen - 1
             intCell = 124 + (intWholeLen - 1) * 3 - intLoop1 * 3
             dBeforeDate = CStr(CInt(Hex(bytInput(intCell + 0)))) & "/" & CStr(CInt(Hex(bytInput(intCell + 1)))) & "/" & CStr(CInt(Hex(bytInput(intCell + 2))))
-            dt3623(intLoop1) = dBeforeDate
+            dtAnalysisDate(intLoop1) = dBeforeDate
         Next intLoop1
         intCount = 0
         'fill Date array for comparison
@@ -402,7 +402,7 @@ Partial Module basConvert1to2
 
         bfirstActive = False
         For intLoop1 = 0 To 34 'this is the day 34!!! to day 0
-            If DateDiff(DateInterval.Day, Date35(intDateIndex), dt3623(intLoop1)) = 0 Then 'search for match of analysis day
+            If DateDiff(DateInterval.Day, Date35(intDateIndex), dtAnalysisDate(intLoop1)) = 0 Then 'search for match of analysis day
                 bfirstActive = True ' set flag to say first analysis day found
                 intCell = intLoop1 ' record index of where found
                 Exit For
@@ -454,7 +454,7 @@ Partial Module basConvert1to2
                 bfirstActive = False 'reset the flag to notify not stated comparisons
                 intDateIndex = intDateIndex + 1 'next day to compare
                 For intLoop3 = 0 To 34
-                    If DateDiff(DateInterval.Day, Date35(intDateIndex), dt3623(intLoop3)) = 0 Then
+                    If DateDiff(DateInterval.Day, Date35(intDateIndex), dtAnalysisDate(intLoop3)) = 0 Then
                         bfirstActive = True
                         intCell = intLoop3
                         Exit For
@@ -482,7 +482,7 @@ Partial Module basConvert1to2
 
         bfirstActive = False
         For intLoop1 = 0 To 34
-            If DateDiff(DateInterval.Day, Date35(intDateIndex), dt3623(intLoop1)) = 0 Then
+            If DateDiff(DateInterval.Day, Date35(intDateIndex), dtAnalysisDate(intLoop1)) = 0 Then
                 bfirstActive = True
                 intCell = intLoop1
                 Exit For
@@ -538,7 +538,7 @@ Partial Module basConvert1to2
                 bfirstActive = False
                 intDateIndex = intDateIndex + 1 'next day to compare
                 For intLoop3 = 0 To 34
-                    If DateDiff(DateInterval.Day, Date35(intDateIndex), dt3623(intLoop3)) = 0 Then
+                    If DateDiff(DateInterval.Day, Date35(intDateIndex), dtAnalysisDate(intLoop3)) = 0 Then
                         bfirstActive = True
                         intCell = intLoop3
                         Exit For
