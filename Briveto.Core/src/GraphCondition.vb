@@ -35,11 +35,11 @@ Public Class GraphCondition
     Private Const MIN_ENERGY As Integer = 0
     Private Const MAX_ENERGY As Integer = 9999
 
-    '目標　金額(順意／月)(範囲)
+    '目標　金額(円／月)(範囲)
     Private Const MIN_COST As Integer = 0
     Private Const MAX_COST As Integer = 999999
 
-    '  発電・消費・売電(順意／kWh)(範囲)　　　
+    '  発電・消費・売電(円／kWh)(範囲)　　　
     Private Const MIN_UNIT As Integer = 0
     Private Const MAX_UNIT As Integer = 99
 
@@ -86,12 +86,12 @@ Public Class GraphCondition
     ''' unused.
     ''' </summary>
     Private mTargetEnergy() As Integer       '目標 電気使用量(kWh/月)
-    Private mTargetCost() As Integer      '目標　金額(順意／月)
+    Private mTargetCost() As Integer      '目標　金額(円／月)
 
-    Private mGenerateCost As Integer               '発電(順意／kWh)　　
-    Private mConsumeCost As Integer                 '消費(順意／kWh)　　
-    Private mSellCost As Integer                    '売電(順意／kWh)　　　
-    Private mBuyCost As Integer              '買電(順意／kWh)
+    Private mGenerateCost As Integer               '発電(円／kWh)　　
+    Private mConsumeCost As Integer                 '消費(円／kWh)　　
+    Private mSellCost As Integer                    '売電(円／kWh)　　　
+    Private mBuyCost As Integer              '買電(円／kWh)
 
 
     '＊＊＊＊＊プロパティ＊＊＊＊＊
@@ -150,7 +150,7 @@ Public Class GraphCondition
         End Get
         Set(ByVal Value As Integer)
             ' Same rule as Year: 13 becomes 0 (not selected), not 12.
-            If Value = NOT_SELECTED OrElse (1 <= Value AndAlso Value <= MAX_MONTH) Then
+            If Value = NOT_SELECTED OrElse (MIN_MONTH <= Value AndAlso Value <= MAX_MONTH) Then
                 Me.mMonth = Value
             Else
                 Me.mMonth = DEFAULT_MONTH
@@ -206,7 +206,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 目標 電気使用量(kWh/月)(順意)
+    ''' 目標 電気使用量(kWh/月)
     ''' </summary>
     ''' <value>0～9999</value>
     ''' <returns></returns>
@@ -214,7 +214,7 @@ Public Class GraphCondition
     Default Public Property TargetEnergy(ByVal month As Integer) As Integer
         Get
             '範囲外の場合
-            If month < 1 OrElse month > MAX_MONTH Then
+            If month < MIN_MONTH OrElse month > MAX_MONTH Then
                 Return INVALID_VALUE
             End If
 
@@ -224,7 +224,7 @@ Public Class GraphCondition
 
         End Get
         Set(ByVal Value As Integer)
-            If 1 <= month AndAlso month <= MAX_MONTH Then
+            If MIN_MONTH <= month AndAlso month <= MAX_MONTH Then
                 ' An out-of-range target stores 0, not the nearest bound. For example, 10000
                 ' becomes 0, not 9999.
                 If MIN_ENERGY <= Value AndAlso Value <= MAX_ENERGY Then
@@ -238,7 +238,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 目標　金額(順意／月)
+    ''' 目標　金額(円／月)
     ''' </summary>
     ''' <value>0～999999</value>
     ''' <returns></returns>
@@ -246,7 +246,7 @@ Public Class GraphCondition
     Public Property TargetCost(ByVal month As Integer) As Integer
         Get
             '範囲外の場合
-            If month < 1 OrElse month > MAX_MONTH Then
+            If month < MIN_MONTH OrElse month > MAX_MONTH Then
                 Return INVALID_VALUE
             End If
 
@@ -255,7 +255,7 @@ Public Class GraphCondition
         Set(ByVal Value As Integer)
             ' Same rules as TargetEnergy, with a range of 0 to 999999. For example, 1000000
             ' becomes 0.
-            If 1 <= month AndAlso month <= MAX_MONTH Then
+            If MIN_MONTH <= month AndAlso month <= MAX_MONTH Then
                 If MIN_COST <= Value AndAlso Value <= MAX_COST Then
                     Me.mTargetCost(month) = Value
                 Else
@@ -267,7 +267,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 発電(順意／kWh)　　
+    ''' 発電(円／kWh)　　
     ''' </summary>
     ''' <value>0～99</value>
     ''' <returns></returns>
@@ -288,7 +288,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 消費(順意／kWh)　　
+    ''' 消費(円／kWh)　　
     ''' </summary>
     ''' <value>0～99</value>
     ''' <returns></returns>
@@ -307,7 +307,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 売電(順意／kWh)　　　
+    ''' 売電(円／kWh)　　　
     ''' </summary>
     ''' <value>0～99</value>
     ''' <returns></returns>
@@ -326,7 +326,7 @@ Public Class GraphCondition
     End Property
 
     ''' <summary>
-    ''' 買電(順意／kWh)
+    ''' 買電(円／kWh)
     ''' </summary>
     ''' <value>0～99</value>
     ''' <returns></returns>
@@ -389,10 +389,10 @@ Public Class GraphCondition
             ' 10350 equals 450 × 23, the default energy target times the default unit cost.
             mTargetCost(i) = DEFAULT_TARGET_COST
         Next
-        mGenerateCost = DEFAULT_UNIT_COST           '発電(順意／kWh)
-        mConsumeCost = DEFAULT_UNIT_COST           '消費(順意／kWh)
-        mSellCost = DEFAULT_UNIT_COST           '売電(順意／kWh)
-        mBuyCost = DEFAULT_UNIT_COST            '買電(順意／kWh)
+        mGenerateCost = DEFAULT_UNIT_COST           '発電(円／kWh)
+        mConsumeCost = DEFAULT_UNIT_COST           '消費(円／kWh)
+        mSellCost = DEFAULT_UNIT_COST           '売電(円／kWh)
+        mBuyCost = DEFAULT_UNIT_COST            '買電(円／kWh)
 
     End Sub
 
