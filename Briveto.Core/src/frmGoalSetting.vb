@@ -118,15 +118,15 @@ Friend Class frmGoalSetting
     End Sub
 
     ' フォーム終了動作のキャンセルを行うためのフラグ
-    Private noClose As Boolean
+    Private allowClose As Boolean
 
-    Private Sub Form1_Closing( _
+    Private Sub frmGoalSetting_Closing( _
      ByVal sender As System.Object, _
      ByVal e As System.ComponentModel.CancelEventArgs) _
      Handles MyBase.Closing
-        ' Every close is cancelled unless noClose is set, so the title bar and Alt+F4 cannot close
+        ' Every close is cancelled unless allowClose is set, so the title bar and Alt+F4 cannot close
         ' the dialog.
-        If Not (noClose) Then
+        If Not (allowClose) Then
             e.Cancel = True
         End If
     End Sub
@@ -147,7 +147,7 @@ Friend Class frmGoalSetting
             Next
         End With
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
-        noClose = True
+        allowClose = True
         Me.Close()
     End Sub
 
@@ -155,7 +155,7 @@ Friend Class frmGoalSetting
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
         ' This must be set before Close, or the Closing handler cancels it.
-        noClose = True
+        allowClose = True
 
         Me.Close()
     End Sub
