@@ -361,7 +361,7 @@ Friend Class frmTimeProgressMonitor
 #End Region
 
     '●フォームロード
-    Private Sub frmProgressMonitor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTimeProgressMonitor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '必須項目の確認用
         If Me.ParentForm Is Nothing Then
             ' With no parent form, the caption is this fixed string. Otherwise it copies the
@@ -378,7 +378,7 @@ Friend Class frmTimeProgressMonitor
     'ここでは制御権を受け取っていない
     'よってまだ別スレッド起動していない
     'そのため別スレッド起動はここ以降で起こなう
-    Private Sub frmProgressMonitor_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmTimeProgressMonitor_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
 
         '所要時間の1%間隔でTimerイベント発生
