@@ -103,14 +103,14 @@ Public Class pnlAchievement
         iattrBack.Dispose()
         '-----------------------------------------------------------------
         '文字の描画
-        Dim buff As String = ""
+        Dim ratioText As String = ""
         ' Any negative value shows the placeholder, not only -1.
         If mRatio < 0 Then
-            buff = "―――％"
+            ratioText = "―――％"
         Else
             ' Converts to full-width characters to match the placeholder, e.g. 85 becomes
             ' "８５％".
-            buff = StrConv(String.Format("{0}%", mRatio), VbStrConv.Wide)
+            ratioText = StrConv(String.Format("{0}%", mRatio), VbStrConv.Wide)
         End If
         Using sbrush As New SolidBrush(Me.ForeColor)
             Dim sf As New StringFormat
@@ -121,7 +121,7 @@ Public Class pnlAchievement
             ' division, a height of 41 gives two 20-pixel halves.
             pe.Graphics.DrawString(mAchievementIndexName, Me.Font, sbrush, _
                 New RectangleF(0, 0, Me.Width, Me.Height \ 2), sf)
-            pe.Graphics.DrawString(buff, Me.Font, sbrush, _
+            pe.Graphics.DrawString(ratioText, Me.Font, sbrush, _
                 New RectangleF(0, Me.Height \ 2, Me.Width, Me.Height \ 2), sf)
             sf.Dispose()
         End Using

@@ -74,13 +74,13 @@ Public Class pnlLastDownload
         End If
 
         'フォントサイズの調整
-        Dim strOne As String = String.Concat(strFixed, strSep, strDate)
+        Dim strLine As String = String.Concat(strFixed, strSep, strDate)
         Dim fontInUse As Font = Me.Font
         Dim szFont As Size
         ' Shrinks the font until label, separator and date fit on one line within both the padded
         ' width and height.
         While True
-            szFont = TextRenderer.MeasureText(pe.Graphics, strOne, fontInUse)
+            szFont = TextRenderer.MeasureText(pe.Graphics, strLine, fontInUse)
             If szFont.Width <= rect.Width Then
                 If szFont.Height <= rect.Height Then
                     Exit While
