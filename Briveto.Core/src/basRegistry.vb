@@ -95,8 +95,6 @@ Module basRegistry
     '// Returns if any last download time value existing in your registry is valid
     '// This also stores the last download time value stored in your registry
     Friend Function GetLastDownload(ByRef dt As DateTime) As Boolean
-        Dim ret As Boolean
-
         '// 1.Read the value stored in your registry
         '//   and convert it into DateTime
         '// 2.Return the DateTime value
@@ -137,8 +135,8 @@ Module basRegistry
             End If
         End Try
 
-        ' Only reached after an exception. ret is never assigned, so the result is False.
-        Return ret
+        ' Only reached after an exception.
+        Return False
     End Function
 
     '// This stores a specified last download time value to your registry
