@@ -130,11 +130,11 @@ Public Class ucPicture
                 Dim drawRect As Rectangle = GetDrawRect(New Rectangle(New Point(0, 0), displayAsset.Size), preDisplayAsset.Size, False)
 
                 ' リサイズした画像をセット
-                Using h As Graphics = Graphics.FromImage(displayAsset)
+                Using g As Graphics = Graphics.FromImage(displayAsset)
                     ' A new Bitmap starts fully transparent, so the area outside drawRect is
                     ' filled white before the picture is drawn.
-                    h.Clear(Color.White)
-                    h.DrawImage(preDisplayAsset, drawRect)
+                    g.Clear(Color.White)
+                    g.DrawImage(preDisplayAsset, drawRect)
                 End Using
 
             Catch ex As Exception
@@ -173,8 +173,8 @@ Public Class ucPicture
 
 
             ' イメージを減色する
-            Dim OsSysColor As Short = rdcCheckOS2BMP(genAsset)
-            Dim rc As Short = rdcReduceColorBmp(genAsset, tempAsset, saveAsset, 256, OsSysColor)
+            Dim bmpMode As Short = rdcCheckOS2BMP(genAsset)
+            rdcReduceColorBmp(genAsset, tempAsset, saveAsset, 256, bmpMode)
 
             ' イメージファイルを読み込む
             imgBmp = Image.FromFile(saveAsset, True)
