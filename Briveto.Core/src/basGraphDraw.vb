@@ -282,13 +282,13 @@ Module basGraphDraw
 						' year. The same date shifts by one in leap years: 1 March is index 59 in
 						' 2007 and 60 in 2008.
 						Dim iTargetYear As Integer = gd.TargetYear - 2000
-						Dim dTargetMonth As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
-						Dim iTargetMonth As Integer = dTargetMonth.DayOfYear - 1
-						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate
+						Dim dTargetDay As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
+						Dim iTargetDay As Integer = dTargetDay.DayOfYear - 1
+						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate
 						' Consumption is generation minus sold plus bought plus outside
 						' generation. The same formula is repeated in every branch, so change them
 						' together.
-						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionOutSide_Generate
+						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionOutSide_Generate
 						gd.Items(i).GoalValue = dayavg
 					Next
 
@@ -380,14 +380,14 @@ Module basGraphDraw
 
 					For i = gd.ValidItemIndexFrom To gd.ValidItemIndexTo
 						Dim iTargetYear As Integer = gd.TargetYear - 2000
-						Dim dTargetMonth As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
-						Dim iTargetMonth As Integer = dTargetMonth.DayOfYear - 1
+						Dim dTargetDay As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
+						Dim iTargetDay As Integer = dTargetDay.DayOfYear - 1
 
 						' Yen values are the kWh figures times the unit prices taken from cond. In
 						' this kind the target is kept in yen as well.
-						gd.Items(i).UpwardValue = genecost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate
+						gd.Items(i).UpwardValue = genecost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate
 
-						gd.Items(i).DownwardValue = conscost * (mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionOutSide_Generate)
+						gd.Items(i).DownwardValue = conscost * (mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionOutSide_Generate)
 
 						gd.Items(i).GoalValue = dayavg
 					Next
@@ -453,10 +453,10 @@ Module basGraphDraw
 
 					For i = gd.ValidItemIndexFrom To gd.ValidItemIndexTo
 						Dim iTargetYear As Integer = gd.TargetYear - 2000
-						Dim dTargetMonth As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
-						Dim iTargetMonth As Integer = dTargetMonth.DayOfYear - 1
-						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate
-						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionOutSide_Generate
+						Dim dTargetDay As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
+						Dim iTargetDay As Integer = dTargetDay.DayOfYear - 1
+						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate
+						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate - mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionSellEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionBuyEle + mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionOutSide_Generate
 					Next
 
 					' The loop below overwrites each item with sold and bought power, so
@@ -502,12 +502,12 @@ Module basGraphDraw
 					Dim totalGeneration As Double = 0.0
 					For i = gd.ValidItemIndexFrom To gd.ValidItemIndexTo
 						Dim iTargetYear As Integer = gd.TargetYear - 2000
-						Dim dTargetMonth As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
-						Dim iTargetMonth As Integer = dTargetMonth.DayOfYear - 1
-						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionSellEle
-						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionBuyEle
+						Dim dTargetDay As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
+						Dim iTargetDay As Integer = dTargetDay.DayOfYear - 1
+						gd.Items(i).UpwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionSellEle
+						gd.Items(i).DownwardValue = mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionBuyEle
 
-						totalGeneration += mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate
+						totalGeneration += mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate
 					Next
 
 					gd.UpwardTotalUriKai = GetSum(gd.Items, Function(it) it.UpwardValue)
@@ -566,12 +566,12 @@ Module basGraphDraw
 					Dim totalGeneration As Double = 0.0
 					For i = gd.ValidItemIndexFrom To gd.ValidItemIndexTo
 						Dim iTargetYear As Integer = gd.TargetYear - 2000
-						Dim dTargetMonth As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
-						Dim iTargetMonth As Integer = dTargetMonth.DayOfYear - 1
-						gd.Items(i).UpwardValue = sellcost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionSellEle
-						gd.Items(i).DownwardValue = buycost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionBuyEle
+						Dim dTargetDay As Date = New Date(gd.TargetYear, gd.TargetMonth, i)
+						Dim iTargetDay As Integer = dTargetDay.DayOfYear - 1
+						gd.Items(i).UpwardValue = sellcost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionSellEle
+						gd.Items(i).DownwardValue = buycost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionBuyEle
 
-						totalGeneration += genecost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetMonth).AdditionGenerate
+						totalGeneration += genecost * mf2.YearData1day(iTargetYear).YearData1Day(iTargetDay).AdditionGenerate
 					Next
 
 					gd.UpwardTotalUriKai = GetSum(gd.Items, Function(it) it.UpwardValue)
@@ -792,22 +792,22 @@ Module basGraphDraw
 		ByRef gd As GraphData, _
 		ByRef gp As GraphParameters _
 	) As Boolean
-		Dim bold As Pen = Nothing
-		Dim fine As Pen = Nothing
+		Dim solidPen As Pen = Nothing
+		Dim dashedPen As Pen = Nothing
 		Dim brush As Brush = Nothing
 		Dim axisFont As Font = Nothing
 		Dim axisFormat As New StringFormat()
 
 		Try
 			' 外枠ライン
-			bold = New Pen(gp.AxesColor, 1)
-			With bold
+			solidPen = New Pen(gp.AxesColor, 1)
+			With solidPen
 				.StartCap = LineCap.Square
 				.EndCap = LineCap.Square
 			End With
 
-			fine = New Pen(gp.AxesColor, 1)
-			With fine
+			dashedPen = New Pen(gp.AxesColor, 1)
+			With dashedPen
 				.DashStyle = Drawing2D.DashStyle.Dash
 				.StartCap = LineCap.Square
 				.EndCap = LineCap.Square
@@ -818,8 +818,8 @@ Module basGraphDraw
 			axisFont = New Font(gp.FontFamilyName, gp.FontSize, GraphicsUnit.Point)
 
 			' 両端の縦ライン
-			g.DrawLine(bold, gp.GraphRect.Left, gp.GraphRect.Top, gp.GraphRect.Left, gp.GraphRect.Bottom)
-			g.DrawLine(bold, gp.GraphRect.Right, gp.GraphRect.Top, gp.GraphRect.Right, gp.GraphRect.Bottom)
+			g.DrawLine(solidPen, gp.GraphRect.Left, gp.GraphRect.Top, gp.GraphRect.Left, gp.GraphRect.Bottom)
+			g.DrawLine(solidPen, gp.GraphRect.Right, gp.GraphRect.Top, gp.GraphRect.Right, gp.GraphRect.Bottom)
 
 			' 単位
 			axisFormat.Alignment = StringAlignment.Near
@@ -840,7 +840,7 @@ Module basGraphDraw
 
 				' データがない場合－点線で目盛を描画
 				If Not gd.DataFlg Then
-					g.DrawLine(fine, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
+					g.DrawLine(dashedPen, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
 				Else
 					' データがある場合－個々の目盛に縦軸の目盛キャプションを描画、
 					' Ｙ=0 はマーキング
@@ -852,9 +852,9 @@ Module basGraphDraw
 
 					' The zero line is drawn solid; CreateGraphData keeps zero on a grid line.
 					If scale = 0 Then
-						g.DrawLine(bold, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
+						g.DrawLine(solidPen, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
 					Else
-						g.DrawLine(fine, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
+						g.DrawLine(dashedPen, gp.GraphRect.Left, y, gp.GraphRect.Right, y)
 					End If
 				End If
 			Next
@@ -867,8 +867,8 @@ Module basGraphDraw
 		Finally
 			If axisFont IsNot Nothing Then axisFont.Dispose()
 			If brush IsNot Nothing Then brush.Dispose()
-			If fine IsNot Nothing Then fine.Dispose()
-			If bold IsNot Nothing Then bold.Dispose()
+			If dashedPen IsNot Nothing Then dashedPen.Dispose()
+			If solidPen IsNot Nothing Then solidPen.Dispose()
 		End Try
 
 	End Function
@@ -882,11 +882,11 @@ Module basGraphDraw
 		ByRef gp As GraphParameters _
 	) As Boolean
 
-		Dim bold As Pen = Nothing
-		Dim fine As Pen = Nothing
-		Dim fill As Brush = Nothing
-		Dim fill2 As Brush = Nothing
-		Dim bold2 As Pen = Nothing
+		Dim upwardPen As Pen = Nothing
+		Dim downwardPen As Pen = Nothing
+		Dim downwardFill As Brush = Nothing
+		Dim upwardFill As Brush = Nothing
+		Dim goalPen As Pen = Nothing
 		Dim barBrush As Brush = Nothing
 		Dim barFont As Font = Nothing
 		Dim barFormat As New StringFormat()
@@ -905,18 +905,18 @@ Module basGraphDraw
 
 			' 発電セグメント
 
-			bold = New Pen(gp.UpwardPenColor, 1)
-			fill2 = New SolidBrush(gp.UpwardBarColor)
+			upwardPen = New Pen(gp.UpwardPenColor, 1)
+			upwardFill = New SolidBrush(gp.UpwardBarColor)
 
 			' 消費セグメント
 
 
-			fine = New Pen(gp.DownwardPenColor, 1)
-			fill = New SolidBrush(gp.DownwardBarColor)
+			downwardPen = New Pen(gp.DownwardPenColor, 1)
+			downwardFill = New SolidBrush(gp.DownwardBarColor)
 
 			' 目標ライン
 			If gd.Kind = 0 OrElse gd.Kind = 1 Then
-				bold2 = New Pen(gp.GoalLineColor, gp.GoalLineWidth)
+				goalPen = New Pen(gp.GoalLineColor, gp.GoalLineWidth)
 			End If
 
 			barBrush = New SolidBrush(gp.FontColor)
@@ -984,16 +984,16 @@ Module basGraphDraw
 			If upwardBar.Count > 0 Then
 				' Fill comes before outline so the border stays visible. Bars are drawn before the
 				' goal line, labels and icons, which end up on top.
-				g.FillRectangles(fill2, upwardBar.ToArray)
-				g.DrawRectangles(bold, upwardBar.ToArray)
+				g.FillRectangles(upwardFill, upwardBar.ToArray)
+				g.DrawRectangles(upwardPen, upwardBar.ToArray)
 			End If
 			If downwardBar.Count > 0 Then
-				g.FillRectangles(fill, downwardBar.ToArray)
-				g.DrawRectangles(fine, downwardBar.ToArray)
+				g.FillRectangles(downwardFill, downwardBar.ToArray)
+				g.DrawRectangles(downwardPen, downwardBar.ToArray)
 			End If
 			' 目標ライン
 			If (gd.Kind = 0 OrElse gd.Kind = 1) AndAlso goalLine.Count > 1 Then
-				g.DrawLines(bold2, goalLine.ToArray)
+				g.DrawLines(goalPen, goalLine.ToArray)
 			End If
 
 			'X項目ラベル
@@ -1017,11 +1017,11 @@ Module basGraphDraw
 		Catch ex As Exception
 			Return False
 		Finally
-			If bold IsNot Nothing Then bold.Dispose()
-			If fill2 IsNot Nothing Then fill2.Dispose()
-			If fine IsNot Nothing Then fine.Dispose()
-			If fill IsNot Nothing Then fill.Dispose()
-			If bold2 IsNot Nothing Then bold2.Dispose()
+			If upwardPen IsNot Nothing Then upwardPen.Dispose()
+			If upwardFill IsNot Nothing Then upwardFill.Dispose()
+			If downwardPen IsNot Nothing Then downwardPen.Dispose()
+			If downwardFill IsNot Nothing Then downwardFill.Dispose()
+			If goalPen IsNot Nothing Then goalPen.Dispose()
 			If barBrush IsNot Nothing Then barBrush.Dispose()
 			If barFont IsNot Nothing Then barFont.Dispose()
 			barFormat.Dispose()
