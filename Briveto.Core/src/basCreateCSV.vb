@@ -974,7 +974,7 @@ Public Module basCreateCSV
                     Dim outSideGenerate As Integer = 0
 
                     Dim peakHatuden_Month As Integer = 0
-                    Dim peakHatudenMonth As New MonthDay_tbl
+                    Dim peakHatudenDate As New MonthDay_tbl
                     ' SyoeneMokuhyou stays 0 for the current-month row, because no current value
                     ' is read into it.
                     Dim syoeneMokuhyou As Integer = 0
@@ -989,13 +989,13 @@ Public Module basCreateCSV
                     outSideGenerate = mf1.LatestValue.LatestAdditionValue.AdditionOutSide_Generate - mf1.AddtionAmount_MonthBefore.AdditionOutSide_Generate_Day + mf1.ToataDeltaMonth.OutSideEleDeff
 
                     peakHatuden_Month = mf1.LatestValue.LatestValueMonth.PeakGenerate_Month
-                    peakHatudenMonth = mf1.LatestValue.LatestValueMonth.PeakTime_Month
+                    peakHatudenDate = mf1.LatestValue.LatestValueMonth.PeakTime_Month
                     peakSyouhi_Month = mf1.LatestValue.LatestValueMonth.PeakConsumption_Month
                     peakSyouhiDate = mf1.LatestValue.LatestValueMonth.PeakConsumptionDate
 
                     ' The current month is keyed on day 1 of today's month, so it merges with a
                     ' stored record for the same month instead of adding a second row.
-                    deltaList.Add(New MonthDelta(New Date(Date.Today.Year, Date.Today.Month, 1), generated, sold, buyed, outSideGenerate, peakHatuden_Month, peakHatudenMonth, syoeneMokuhyou, peakSyouhi_Month, peakSyouhiDate))
+                    deltaList.Add(New MonthDelta(New Date(Date.Today.Year, Date.Today.Month, 1), generated, sold, buyed, outSideGenerate, peakHatuden_Month, peakHatudenDate, syoeneMokuhyou, peakSyouhi_Month, peakSyouhiDate))
                 End If
 
                 ' Months with the same date are merged as in the monthly table. Only the four
